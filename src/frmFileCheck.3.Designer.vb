@@ -1,0 +1,4 @@
+Partial Class frmFileCheck
+	Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmFileList
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ChkTodayUpdate As System.Windows.Forms.CheckBox
+    Friend WithEvents panCheckPoint As System.Windows.Forms.Panel
+    Friend WithEvents cmdCheckPointClose As System.Windows.Forms.Button
+    Friend WithEvents cmdUpdateCheckPoint As System.Windows.Forms.Button
+    Friend WithEvents txtCheckPoint As System.Windows.Forms.TextBox
+    Friend WithEvents objMenuCheckPoint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdClearCheckPoint As System.Windows.Forms.Button
+    Friend WithEvents cmdSaveShiori As System.Windows.Forms.Button
+    Friend WithEvents cmdClearShiori As System.Windows.Forms.Button
+    Friend WithEvents lstFileComment As System.Windows.Forms.ListBox
+    Friend WithEvents cmbCommentStatus As System.Windows.Forms.ComboBox
+    Friend WithEvents txtCommentId As System.Windows.Forms.TextBox
+    Friend WithEvents TxtFileComment02 As System.Windows.Forms.TextBox
+    Friend WithEvents cmdAddNew As System.Windows.Forms.Button
+    Friend WithEvents cmdDeleteFileComment As System.Windows.Forms.Button
+    Friend WithEvents cmdListAdd02 As System.Windows.Forms.Button
+    Friend WithEvents cmdRef02 As System.Windows.Forms.Button
+    Friend WithEvents cmdRef01 As System.Windows.Forms.Button
+    Friend WithEvents cmdDeleteCommentList As System.Windows.Forms.Button
+    Friend WithEvents cmdClearFileCommentInput As System.Windows.Forms.Button
+    Friend WithEvents cmdFileSetting As System.Windows.Forms.Button
+    Friend WithEvents panFileSetting As System.Windows.Forms.Panel
+    Friend WithEvents cmdSaveFileSetting As System.Windows.Forms.Button
+    Friend WithEvents txtFileSettingPut As System.Windows.Forms.TextBox
+    Friend WithEvents cmdCloseFileSetting As System.Windows.Forms.Button
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents chkFileNameYMD As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDelColumn As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdExcelHidden As System.Windows.Forms.Button
+    Friend WithEvents cmdListHidden As System.Windows.Forms.Button
+    Friend WithEvents panHidden As System.Windows.Forms.Panel
+    Friend WithEvents cmdSelectAllHidden As System.Windows.Forms.Button
+    Friend WithEvents cmdSaveHidden As System.Windows.Forms.Button
+    Friend WithEvents cmdCloseHidden As System.Windows.Forms.Button
+    Friend WithEvents lstHidden As System.Windows.Forms.CheckedListBox
+    Friend WithEvents cmdWhereExtend As System.Windows.Forms.Button
+    Friend WithEvents panWhereExt As System.Windows.Forms.Panel
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents lstCompany As System.Windows.Forms.CheckedListBox
+    Friend WithEvents chkExtend As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCompany As System.Windows.Forms.CheckBox
+    Friend WithEvents lstExtension As System.Windows.Forms.CheckedListBox
+    Friend WithEvents cmdMin As System.Windows.Forms.Button
+    Friend WithEvents cmdCloseWhereExtend As System.Windows.Forms.Button
+    Friend WithEvents cmdComment As System.Windows.Forms.Button
+    Friend WithEvents panFileRef As System.Windows.Forms.Panel
+    Friend WithEvents cmdCloseFileRef As System.Windows.Forms.Button
+    Friend WithEvents cmdFileRef As System.Windows.Forms.Button
+    Friend WithEvents lstRefFiles As System.Windows.Forms.ListBox
+    Friend WithEvents txtFileRefFolder As System.Windows.Forms.TextBox
+    Friend WithEvents lstRefFilesTemplate As System.Windows.Forms.ListBox
+    Friend WithEvents cmdFileTemplateRefresh As System.Windows.Forms.Button
+    Friend WithEvents cmdFileRefAdd As System.Windows.Forms.Button
+End Class
