@@ -10,7 +10,7 @@ Partial Public Class frmFileCheck
     Private Sub txtFolderChange_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtFolderChange.DragDrop
         Dim strFiles() As String = e.Data.GetData(DataFormats.FileDrop)
         ' The initial attribute value is overwritten before it is tested.
-        Dim strAttributes As FileAttributes = File.GetAttributes("C:\")
+        Dim strAttributes As FileAttributes = FileAttributes.Normal
         Dim strMessage As String = "ファイルは追加できません."
         Dim intCheck As Integer = 0
 
@@ -52,7 +52,7 @@ Partial Public Class frmFileCheck
 
     Private Sub txtFolderSashi_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtFolderSashi.DragDrop
         Dim strFiles() As String = e.Data.GetData(DataFormats.FileDrop)
-        Dim strAttributes As FileAttributes = File.GetAttributes("C:\")
+        Dim strAttributes As FileAttributes = FileAttributes.Normal
         Dim strMessage As String = "ファイルは追加できません."
         Dim intCheck As Integer = 0
 
@@ -93,7 +93,7 @@ Partial Public Class frmFileCheck
 
     Private Sub LstFolder_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles LstFolder.DragDrop
         Dim strFiles() As String = e.Data.GetData(DataFormats.FileDrop)
-        Dim strAttributes As FileAttributes = File.GetAttributes("C:\")
+        Dim strAttributes As FileAttributes = FileAttributes.Normal
         Dim objRet As MsgBoxResult = MsgBoxResult.No
         Dim strMessage As String = "ファイルは追加できません."
         Dim intCheck As Integer = 0
@@ -223,7 +223,7 @@ Partial Public Class frmFileCheck
 
     Private Sub lstFolderExclusion_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstFolderExclusion.DragDrop
         Dim strFiles() As String = e.Data.GetData(DataFormats.FileDrop)
-        Dim strAttributes As FileAttributes = File.GetAttributes("C:\")
+        Dim strAttributes As FileAttributes = FileAttributes.Normal
         Dim strMessage As String = "ファイルは追加できません."
         Dim intCheck As Integer = 0
 

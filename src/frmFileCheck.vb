@@ -8,15 +8,6 @@ Partial Public Class frmFileCheck
         InitializeComponent()
     End Sub
 
-    ''' <summary>
-    ''' One folder row: its ID, title and path.
-    ''' </summary>
-    Private Structure minfFolderInfo
-        Dim strMDBDataFOLDER_ID As String
-        Dim strMDBDataTITLE As String
-        Dim strMDBDataFOLDER_PATH As String
-    End Structure
-
     Private mbolShown As Boolean = False
 
     Private Sub frmFileInfo_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing

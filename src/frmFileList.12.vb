@@ -211,11 +211,11 @@ Partial Public Class frmFileList
                         strCurFileID = pIn2String(objRecord("file_id"), False, pFORMAT_NUM5)
 
                         objGrid.Item(COL_FILE_ID, lngCurRowNo).Value = strCurFileID                       'FILE_ID
-                        objGrid.Item(COL_選択, lngCurRowNo).Value = ""                                    '選択
+                        objGrid.Item(COL_COPY, lngCurRowNo).Value = ""                                    '選択
                         bolRouteUnMatch = ChkFileIDtoRefFile(strCurFileID, minfRefFiles) '成り済まし関連調査結果
                         If bolRouteUnMatch = False Then
                         Else
-                            objGrid.Item(COL_ファイル存在フォルダ不一致, lngCurRowNo).Value = pMSG_MARK_ON
+                            objGrid.Item(COL_関連F, lngCurRowNo).Value = pMSG_MARK_ON
                         End If
 
 
@@ -265,7 +265,7 @@ Partial Public Class frmFileList
                                 objGrid.Item(COL_文字色, lngCurRowNo).Value = System.Drawing.ColorTranslator.ToWin32(colFont).ToString
                             End If
                         End If
-                        objGrid.Item(COL_ファイル名, lngCurRowNo).Value = pIn2String(objRecord("file_name_org"), False, "")                            'ファイル名
+                        objGrid.Item(COL_FILE_NM, lngCurRowNo).Value = pIn2String(objRecord("file_name_org"), False, "")                            'ファイル名
                         strFolderFull = pIn2String(objRecord("folder_name_root"), False, "")
                         objGrid.Item(COL_FOLDER_ROOT, lngCurRowNo).Value = pIn2String(objRecord("folder_name_root"), False, "")  'フォルダ
                         objGrid.Item(COL_FOLDER, lngCurRowNo).Value = strFolderFull & pIn2String(objRecord("file_foldername_org"), False, "")  'フォルダ
@@ -279,7 +279,7 @@ Partial Public Class frmFileList
                         If pIn2Number(objRecord("FILE_READONLY_CHANGE")) = 0 Then                                                              '読専（True:未設定の場合があり数値にする）
                         Else
                             objGrid.Item(COL_ファイル読取専用, lngCurRowNo).Value = pMSG_MARK_ON
-                            objGrid.Item(COL_サイン確認, lngCurRowNo).Value = pMSG_MARK_ON
+                            objGrid.Item(COL_ファイル読取専用変更, lngCurRowNo).Value = pMSG_MARK_ON
                         End If
                         objGrid.Item(COL_拡張子, lngCurRowNo).Value = pIn2String(objRecord("file_extend_org"), False, "")                     '拡張子
                         objGrid.Item(COL_ファイル属性タイトル, lngCurRowNo).Value = pIn2String(objRecord("DSO_タイトル"), False, "")         'タイトル
@@ -306,7 +306,7 @@ Partial Public Class frmFileList
                         pRetVal = pChk_File(strDestFile)                                                                                'チェック
                         If pRetVal = eRetCode.failed Then
                         Else
-                            objGrid.Item(COL_CHANGE_FILE, lngCurRowNo).Value = "*"                                'チェックフラグ
+                            objGrid.Item(COL_COPY, lngCurRowNo).Value = "*"                                'チェックフラグ
                         End If
 
                         ' Lower-cased copies without the root folder prefix, unlike COL_FOLDER and
@@ -367,8 +367,8 @@ Partial Public Class frmFileList
 
                         If lngComment = 0 Then
                         Else
-                            objGrid.Item(COL_コメント有り, lngCurRowNo).Value = "*"                'コメントあり
-                            objGrid.Item(COL_ファイルコメント, lngCurRowNo).Value = strCommWk      'コメント
+                            objGrid.Item(COL_COMMENT, lngCurRowNo).Value = "*"                'コメントあり
+                            objGrid.Item(COL_COMMENT_PUT, lngCurRowNo).Value = strCommWk      'コメント
                         End If
 
 
@@ -476,14 +476,14 @@ Partial Public Class frmFileList
                             colBack = System.Drawing.ColorTranslator.FromWin32(pIn2Number(objRecord("COLOR_BACK")))
                             colFont = System.Drawing.ColorTranslator.FromWin32(pIn2Number(objRecord("COLOR_FONT")))
                         End If
-                        objGrid.Item(COL_ファイル種類, lngCurRowNo).Value = strFileTypeNm
+                        objGrid.Item(COL_FILE_TYPE, lngCurRowNo).Value = strFileTypeNm
                         ' The type colour goes on the type cell only while bolColor is False, so
                         ' it does not show over a row that an earlier step coloured. colBack and
                         ' colFont were overwritten just above, so the status colours chosen
                         ' earlier are no longer held here.
                         If bolColor = False Then
-                            objGrid.Item(COL_ファイル種類, lngCurRowNo).Style.BackColor = colBack
-                            objGrid.Item(COL_ファイル種類, lngCurRowNo).Style.ForeColor = colFont
+                            objGrid.Item(COL_FILE_TYPE, lngCurRowNo).Style.BackColor = colBack
+                            objGrid.Item(COL_FILE_TYPE, lngCurRowNo).Style.ForeColor = colFont
                         End If
 
                         '" 'シングルコーテーション" を置換されたファイル名有
@@ -492,7 +492,7 @@ Partial Public Class frmFileList
                         ' path columns are converted back, so this must run after they are filled.
                         ' COL_FOLDER_ROOT and COL_REF_FILE_FULL are not converted.
                         If pIn2Number(objRecord("シングルコーテーションフラグ")) = 1 Then
-                            objGrid.Item(COL_ファイル名, lngCurRowNo).Value = objGrid.Item(COL_ファイル名, lngCurRowNo).Value.ToString.Replace("’", "'")
+                            objGrid.Item(COL_FILE_NM, lngCurRowNo).Value = objGrid.Item(COL_FILE_NM, lngCurRowNo).Value.ToString.Replace("’", "'")
                             objGrid.Item(COL_FILEFULL_SHORT, lngCurRowNo).Value = objGrid.Item(COL_FILEFULL_SHORT, lngCurRowNo).Value.ToString.Replace("’", "'")
                             objGrid.Item(COL_FOLDER, lngCurRowNo).Value = objGrid.Item(COL_FOLDER, lngCurRowNo).Value.ToString.Replace("’", "'")
                             objGrid.Item(COL_FOLDER_SHORT, lngCurRowNo).Value = objGrid.Item(COL_FOLDER_SHORT, lngCurRowNo).Value.ToString.Replace("’", "'")
@@ -583,11 +583,11 @@ Partial Public Class frmFileList
                 Select Case col.Index
                     Case COL_行背景
                         col.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                    Case COL_ファイル名   'Hidden
+                    Case COL_FILE_NM   'Hidden
                     Case COL_確認状態背景    'Hidden
                     Case COL_拡張子   'Hidden
                     Case COL_CHECKPOINT   'Hidden
-                    Case COL_確認状態, COL_ファイル種類, COL_空白1
+                    Case COL_確認状態, COL_FILE_TYPE
                         col.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
                     Case COL_ファイル属性タイトル, COL_ファイル属性件名, COL_ファイル属性項目分類, COL_ファイル属性コメント 'ファイル属性
                         col.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
@@ -603,9 +603,9 @@ Partial Public Class frmFileList
                 ' In search-form mode some columns are hidden and the full path is forced visible.
                 If pbolModeSerchForm = True Then
                     Select Case col.Index
-                        Case COL_行背景, COL_選択, COL_ファイルコメント, COL_ファイル属性タイトル 'hidden
+                        Case COL_行背景, COL_COPY, COL_COMMENT_PUT, COL_ファイル属性タイトル 'hidden
                             col.Visible = False
-                        Case COL_チェックポイント 'hidden
+                        Case COL_CHECKPOINT 'hidden
                             If pbolModeSashi = False Then
                                 col.Visible = False
                             End If

@@ -365,7 +365,7 @@ Partial Public Class frmFileList
             pShowMessageLabel(Me, Me.lblMessage, True, "Excel出力中です...", 3)
             pEnabledCommandBoutton(Me, False, False, True)
 
-            pRetVal = putExcel(strExcelFileName)
+            pRetVal = putExcel(strExcelFileName, False)
             If pRetVal = eRetCode.failed Then
             Else
                 Dim msgAns As MsgBoxResult = MsgBoxResult.No
@@ -474,7 +474,7 @@ Partial Public Class frmFileList
     Private Sub cmdGridWidth_Click(sender As Object, e As EventArgs) Handles cmdGridWidth.Click
         ' The default layout is applied first and then saved, so the reset persists.
         GridIni(True)
-        GetSaveGridIDFormWidth(eGetSave.eSave)
+        GetSaveGridIDFormWidth(eGetSave.eSave, Nothing)
     End Sub
 
     Private Sub cmdGridMulti_Click(sender As Object, e As EventArgs) Handles cmdGridMulti.Click

@@ -532,7 +532,7 @@ Partial Public Class frmFileList
     End Sub
     Private Sub TextBox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtFileComment01.KeyPress
         ' Swallows Enter so the comment box never takes a line break from the keyboard.
-        If e.KeyChar = vbCr OrElse e.KeyChar = COL_ファイル変更日 Then e.Handled = True
+        If e.KeyChar = vbCr OrElse e.KeyChar = ChrW(Keys.Escape) Then e.Handled = True
     End Sub
     Private Sub Text_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles _
       TxtFileComment01.GotFocus, TxtFileComment02.GotFocus

@@ -122,23 +122,23 @@ Partial Public Class frmFileList
 		lstFolder.ItemHeight = intFontSize * 1.2
 		
 		'新規列追加
-		objGrid.Columns.Add("COL_" & COL_変更フラグ.ToString, mMSG_変更)
+		objGrid.Columns.Add("COL_" & COL_変更.ToString, mMSG_変更)
 		objGrid.Columns.Add("COL_" & COL_FILE_ID.ToString, "FILE_ID")
-		objGrid.Columns.Add("COL_" & COL_選択.ToString, "*")
-        objGrid.Columns.Add("COL_" & COL_関連ファイル.ToString, "関")
+		objGrid.Columns.Add("COL_" & COL_COPY.ToString, "*")
+        objGrid.Columns.Add("COL_" & COL_関連F.ToString, "関")
         objGrid.Columns.Add("COL_" & COL_確認日.ToString, "確認日")
 		objGrid.Columns.Add("COL_" & COL_確認状態.ToString, "確認状態")
-		objGrid.Columns.Add("COL_" & COL_ファイル名.ToString, "ファイル名")
+		objGrid.Columns.Add("COL_" & COL_FILE_NM.ToString, "ファイル名")
 		objGrid.Columns.Add("COL_" & COL_FILE_TYPE.ToString, "TYPE")
-		objGrid.Columns.Add("COL_" & COL_コメント.ToString, "コメ" & vbCrLf & "ント")
-		objGrid.Columns.Add("COL_" & COL_コメント文字.ToString, "コメント" & vbCrLf & "文字")
+		objGrid.Columns.Add("COL_" & COL_COMMENT.ToString, "コメ" & vbCrLf & "ント")
+		objGrid.Columns.Add("COL_" & COL_COMMENT_PUT.ToString, "コメント" & vbCrLf & "文字")
 		objGrid.Columns.Add("COL_" & COL_CHECKPOINT.ToString, "確認")
         objGrid.Columns.Add("COL_" & COL_FILEOPEN.ToString, "Open" & vbCrLf & "File")
         objGrid.Columns.Add("COL_" & COL_重複件数.ToString, "重複" & vbCrLf & "件数")
         objGrid.Columns.Add("COL_" & COL_差換回数.ToString, "差換" & vbCrLf & "回数")
         objGrid.Columns.Add("COL_" & COL_拡張子.ToString, "拡張子")
         objGrid.Columns.Add("COL_" & COL_ファイル読取専用.ToString, "読取" & vbCrLf & "専用")
-		objGrid.Columns.Add("COL_" & COL_ファイル属性題名.ToString, "タイトル" & vbCrLf & "DSO")
+		objGrid.Columns.Add("COL_" & COL_ファイル属性タイトル.ToString, "タイトル" & vbCrLf & "DSO")
 		objGrid.Columns.Add("COL_" & COL_ファイル属性件名.ToString, "件名" & vbCrLf & "DSO")
 		objGrid.Columns.Add("COL_" & COL_ファイル属性項目分類.ToString, "項目分類" & vbCrLf & "DSO")
 		objGrid.Columns.Add("COL_" & COL_ファイル属性コメント.ToString, "コメント" & vbCrLf & "DSO")
@@ -169,7 +169,7 @@ Partial Public Class frmFileList
 		objGrid.Columns.Add("COL_" & COL_文字色.ToString, "文字色")
 		objGrid.Columns.Add("COL_" & COL_行背景.ToString, "行背景")
 		objGrid.Columns.Add("COL_" & COL_確認状態背景.ToString, "状態背景")
-		objGrid.Columns.Add("COL_" & COL_読取専用変更.ToString, "読取専用" & vbCrLf & "変更")
+		objGrid.Columns.Add("COL_" & COL_ファイル読取専用変更.ToString, "読取専用" & vbCrLf & "変更")
 		objGrid.Columns.Add("COL_" & COL_REF_FILE_FULL.ToString, "関連ファイル")
 
         Dim para As DataGridViewColumn
@@ -219,19 +219,19 @@ Partial Public Class frmFileList
                 Case COL_FILEOPEN
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 2.5)
                     objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                Case COL_選択
+                Case COL_COPY
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 1)
                     objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
-                Case COL_関連ファイル
+                Case COL_関連F
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 1)
                     objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
-                Case COL_ファイル名
+                Case COL_FILE_NM
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 5)
                     objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_FILE_TYPE
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 2)
                     objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                Case COL_コメント
+                Case COL_COMMENT
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 1)
                     objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                 Case COL_拡張子
@@ -240,7 +240,7 @@ Partial Public Class frmFileList
                     ' gives the extension column about three characters.
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString("項目分類", Me.Font).Width * 0.75)
                     objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                Case COL_ファイル属性題名
+                Case COL_ファイル属性タイトル
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString("項目分類", Me.Font).Width * 2)
                     objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_ファイル属性件名, COL_ファイル属性作成者, COL_ファイル属性会社名
@@ -264,7 +264,7 @@ Partial Public Class frmFileList
                 Case COL_BOOKMARK, COL_しおり
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 2)
                     objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                Case COL_コメント文字, COL_FOLDER, COL_FOLDER_SHORT,
+                Case COL_COMMENT_PUT, COL_FOLDER, COL_FOLDER_SHORT,
                      COL_FILEFULL_SHORT, COL_FILEFULL, COL_FILE_EDIT, COL_FILE_DELETE,
                      COL_SINGLE_FLG, COL_FOLDER_ID, COL_確認日PREV, COL_状態PREV
                     para.Visible = False
@@ -277,7 +277,7 @@ Partial Public Class frmFileList
                 Case COL_背景色,
                      COL_文字色,
                      COL_行背景,
-                     COL_確認状態背景, COL_読取専用変更
+                     COL_確認状態背景, COL_ファイル読取専用変更
                     If pbolDebugMode = True Then
                         para.Visible = True
                     Else
@@ -309,7 +309,7 @@ Partial Public Class frmFileList
 
         ' Freezing a DataGridView column also freezes every column to its left, so all columns
         ' before the file name stay in view when scrolling sideways.
-        objGrid.Columns(COL_ファイル名).Frozen = True
+        objGrid.Columns(COL_FILE_NM).Frozen = True
 
         pDoevents()
 
@@ -373,8 +373,8 @@ Partial Public Class frmFileList
 		objGridF.RowHeadersDefaultCellStyle.BackColor = Me.BackColor
 		
 		'新規列追加
-		objGridF.Columns.Add("COL_" & COL_文字列.ToString, "FILE TYPE")
-		objGridF.Columns.Add("COL_" & COL_コード.ToString, "No.")
+		objGridF.Columns.Add("COL_" & COL_F_FILE_TYPE_NM.ToString, "FILE TYPE")
+		objGridF.Columns.Add("COL_" & COL_F_FILE_TYPE_NO.ToString, "No.")
 
         Dim para As DataGridViewColumn
 
@@ -386,10 +386,10 @@ Partial Public Class frmFileList
             para.SortMode = DataGridViewColumnSortMode.NotSortable
 
             Select Case para.Index
-                Case COL_文字列
+                Case COL_F_FILE_TYPE_NM
                     sgnW = 200
                     para.CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                Case COL_コード
+                Case COL_F_FILE_TYPE_NO
                     ' The code column is hidden but still holds the number for each file type row.
                     para.Visible = False
                     sgnW = 200
@@ -401,7 +401,7 @@ Partial Public Class frmFileList
         Next para
 
         ' The file type column stays in view when scrolling sideways.
-        objGridF.Columns(COL_文字列).Frozen = True
+        objGridF.Columns(COL_F_FILE_TYPE_NM).Frozen = True
 
         pDoevents()
 

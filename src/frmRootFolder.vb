@@ -49,7 +49,7 @@ Public Class frmRootFolder
     Private Sub txtFolderRootChange_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtFolderRootChange.DragDrop
         'ファイルがドラッグされている場合
         Dim strTarget() As String = e.Data.GetData(DataFormats.FileDrop)
-        Dim attr As FileAttributes = File.GetAttributes("C:\")
+        Dim attr As FileAttributes = FileAttributes.Normal
         Dim msg As String = "ファイルは追加できません."
         Dim intItemCheck As Integer = 0
         Application.DoEvents()

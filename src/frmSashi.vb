@@ -347,7 +347,7 @@ Public Class frmSashi
         ' Copies dropped files into the replace folder and adds their names to the list. A drop
         ' that includes any folder is rejected as a whole.
         Dim strFiles() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
-        Dim objAttributes = IO.File.GetAttributes("C:\")
+        Dim objAttributes = IO.FileAttributes.Normal
         Dim intRow As Integer = 0
         Dim intFind As Integer = 0
         Dim bolFind As Boolean = False

@@ -261,7 +261,7 @@ ExitSub:
         End If
 
         'Folder名 を得る
-        strFolder = pOpenFolderDialog(strFolder, "", False)
+        strFolder = pOpenFolderDialog("フォルダを選択して下さい.", strFolder, False)
         ' An empty result leaves the box unchanged.
         If strFolder.Length = 0 Then
             GoTo ExitSub
@@ -361,7 +361,7 @@ ExitSub:
     '******************************************************************
     Private Sub txtFileRefFolder_DragDrop(sender As Object, e As DragEventArgs) Handles txtFileRefFolder.DragDrop
         Dim fileNames() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
-        Dim attr As FileAttributes = System.IO.File.GetAttributes("C:\")
+        Dim attr As FileAttributes = System.IO.FileAttributes.Normal
         Dim strWk As String = "ファイルは追加できません."
         Dim intAdd As Integer = 0
         Dim strFolder As String = ""
@@ -437,7 +437,7 @@ ExitSub:
     '******************************************************************
     Private Sub txtFileRefFolderTemplate_DragDrop(sender As Object, e As DragEventArgs) Handles txtFileRefFolderTemplate.DragDrop
         Dim fileNames() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
-        Dim attr As FileAttributes = System.IO.File.GetAttributes("C:\")
+        Dim attr As FileAttributes = System.IO.FileAttributes.Normal
         Dim strWk As String = "ファイルは追加できません."
         Dim intAdd As Integer = 0
         Dim strFolderTop As String = ""
@@ -524,7 +524,7 @@ ExitSub:
     '******************************************************************
     Private Sub txtFileTemplateDefault_DragDrop(sender As Object, e As DragEventArgs) Handles txtFileTemplateDefault.DragDrop
         Dim fileNames() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
-        Dim attr As FileAttributes = System.IO.File.GetAttributes("C:\")
+        Dim attr As FileAttributes = System.IO.FileAttributes.Normal
         Dim strWk As String = "フォルダは追加できません."
         Dim intAdd As Integer = 0
         Dim strFolderTop As String = ""

@@ -522,7 +522,7 @@ Public Class frmSettingSystem
         Dim fileName As String() = CType(e.Data.GetData(DataFormats.FileDrop), String())
 
         Dim attr As System.IO.FileAttributes =
-            System.IO.File.GetAttributes("C:\")
+            System.IO.FileAttributes.Normal
 
         ' This text stays the message when the dropped item is a folder, because intCnt remains 0.
         Dim strMsg As String = "フォルダは追加できません."
