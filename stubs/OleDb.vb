@@ -187,13 +187,17 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ' The Jet dialect the backends lack, outside quoted literals: #date# becomes a quoted date.
-        ' For SQLite also every date in a quoted literal takes the stored form.
+        ' For SQLite also every date in a quoted literal takes the stored form. For MariaDB a LIKE
+        ' pattern gets an escape character no text holds, since '\' (paths) is no escape in Jet.
         Private Shared Function Translate(strSQL As String, bolSqlite As Boolean) As String
+            Const cESCAPE As String = " ESCAPE CHAR(1)"
             Dim sb As New Text.StringBuilder()
             Dim i As Integer = 0
             Dim j As Integer
+            Dim intLike As Integer = -1     ' ( depth inside the pattern after LIKE, -1 = none
             Do While i < strSQL.Length
-                If strSQL(i) = "'"c Then
+                Dim c As Char = strSQL(i)
+                If c = "'"c Then
                     j = i + 1
                     Do While j < strSQL.Length
                         If strSQL(j) = "'"c Then
@@ -213,18 +217,43 @@ Namespace Global.System.Data.OleDb
                     If bolSqlite Then strText = DateText(strText)
                     sb.Append("'").Append(strText).Append("'")
                     i = j + 1
-                ElseIf strSQL(i) = "#"c AndAlso strSQL.IndexOf("#"c, i + 1) > 0 Then
+                ElseIf c = "#"c AndAlso strSQL.IndexOf("#"c, i + 1) > 0 Then
                     j = strSQL.IndexOf("#"c, i + 1)
                     Dim strText As String = strSQL.Substring(i + 1, j - i - 1)
                     If bolSqlite Then strText = DateText(strText)
                     sb.Append("'").Append(strText.Replace("'", "''")).Append("'")
                     i = j + 1
+                ElseIf Not bolSqlite AndAlso i + 4 <= strSQL.Length AndAlso String.Compare(strSQL, i, "like", 0, 4, True) = 0 _
+                        AndAlso (i = 0 OrElse Not IsWordChar(strSQL(i - 1))) _
+                        AndAlso (i + 4 = strSQL.Length OrElse Not IsWordChar(strSQL(i + 4))) Then
+                    sb.Append(strSQL, i, 4)
+                    i += 4
+                    intLike = 0
+                    Continue Do
                 Else
-                    sb.Append(strSQL(i))
+                    sb.Append(c)
                     i += 1
+                    If intLike < 0 Then Continue Do
+                    If c = "("c Then
+                        intLike += 1
+                        Continue Do
+                    ElseIf c = ")"c Then
+                        intLike -= 1
+                    ElseIf c <> "?"c Then
+                        Continue Do
+                    End If
+                End If
+                ' the pattern after LIKE ends here
+                If intLike = 0 Then
+                    sb.Append(cESCAPE)
+                    intLike = -1
                 End If
             Loop
             Return sb.ToString()
+        End Function
+
+        Private Shared Function IsWordChar(c As Char) As Boolean
+            Return Char.IsLetterOrDigit(c) OrElse c = "_"c
         End Function
 
         ' yyyy/M/d[ H:mm[:ss]] -> yyyy-MM-dd HH:mm:ss, so dates compare in date order; other text as is.

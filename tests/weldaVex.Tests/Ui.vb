@@ -14,7 +14,7 @@ Friend Module Ui
 
     Private ReadOnly mWork As New BlockingCollection(Of Action)
     Private mThread As Thread
-    Private mTimer As Timer
+    Private mTimer As System.Windows.Forms.Timer
     Private ReadOnly mAnswered As New HashSet(Of Form)
 
     ''' <summary>Replies, in order, to the dialogs that open.</summary>
@@ -42,7 +42,7 @@ Friend Module Ui
                           Replies.Clear()
                           Messages.Clear()
                           If mTimer Is Nothing Then
-                              mTimer = New Timer With {.Interval = 50}
+                              mTimer = New System.Windows.Forms.Timer With {.Interval = 50}
                               AddHandler mTimer.Tick, AddressOf Answer
                               mTimer.Start()
                           End If

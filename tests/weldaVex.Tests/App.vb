@@ -1,0 +1,74 @@
+Imports System.Data
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' Starts the program as a new user would: the exe folder holds the template fileCheck.mdb and no
+''' settings folder yet; the main window is created, shown, and its start-up runs.
+''' </summary>
+Friend Module App
+
+    Public ReadOnly ExeFolder As String = basFile.pGetAppPath()
+    Public ReadOnly SettingFolder As String = Path.Combine(ExeFolder, "Setting")
+    Public ReadOnly WorkFolder As String = Path.Combine(ExeFolder, "work")
+
+    ''' <summary>Clears what earlier starts left and puts the template database beside the exe.</summary>
+    Public Sub FreshMachine()
+        For Each folder In {SettingFolder, Path.Combine(ExeFolder, "log"), WorkFolder}
+            If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        Next
+        Directory.CreateDirectory(WorkFolder)
+        Dim template = Path.Combine(ExeFolder, "fileCheck.mdb")
+        If File.Exists(template) Then File.Delete(template)
+        SqliteConnection.CreateFile(template)
+        Using conn As New SqliteConnection("Data Source=" & template)
+            conn.Open()
+            Using cmd = conn.CreateCommand()
+                cmd.CommandText = File.ReadAllText(Path.Combine(ExeFolder, "fileCheck.sql"))
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        basFileCheck.pbolConnectDBSQLServer = False
+    End Sub
+
+    ''' <summary>Opens the main window and waits for its start-up (Shown) to finish.</summary>
+    Public Function StartMain() As frmFileCheck
+        Dim frm As New frmFileCheck
+        frm.Show()
+        Pump(1500)
+        Return frm
+    End Function
+
+    ''' <summary>A fresh machine, then the main window.</summary>
+    Public Function FirstStart() As frmFileCheck
+        FreshMachine()
+        Return StartMain()
+    End Function
+
+    ''' <summary>Makes a file with the given text under the work folder, and its folders.</summary>
+    Public Function MakeFile(relative As String, Optional text As String = "x") As String
+        Dim full = Path.Combine(WorkFolder, relative)
+        Directory.CreateDirectory(Path.GetDirectoryName(full))
+        File.WriteAllText(full, text)
+        Return full
+    End Function
+
+    ''' <summary>Reads rows of the program's database file directly.</summary>
+    Public Function Query(sql As String) As List(Of Object())
+        Dim rows As New List(Of Object())
+        Using conn As New SqliteConnection("Data Source=" & Path.Combine(SettingFolder, "fileCheck.mdb"))
+            conn.Open()
+            Using cmd = conn.CreateCommand()
+                cmd.CommandText = sql
+                Using rd = cmd.ExecuteReader()
+                    While rd.Read()
+                        Dim row(rd.FieldCount - 1) As Object
+                        rd.GetValues(row)
+                        rows.Add(row)
+                    End While
+                End Using
+            End Using
+        End Using
+        Return rows
+    End Function
+
+End Module
