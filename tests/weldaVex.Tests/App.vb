@@ -9,7 +9,11 @@ Friend Module App
 
     Public ReadOnly ExeFolder As String = basFile.pGetAppPath()
     Public ReadOnly SettingFolder As String = Path.Combine(ExeFolder, "Setting")
-    Public ReadOnly WorkFolder As String = Path.Combine(ExeFolder, "work")
+    ''' <summary>
+    ''' The user's folder of documents. The program lower-cases the folder paths it registers (Windows
+    ''' paths ignore case), so on this machine a registered folder has a lower-case path.
+    ''' </summary>
+    Public ReadOnly WorkFolder As String = Path.Combine("/tmp", "weldavex_work_" & Process.GetCurrentProcess().Id)
 
     ''' <summary>Clears what earlier starts left and puts the template database beside the exe.</summary>
     Public Sub FreshMachine()
@@ -42,6 +46,27 @@ Friend Module App
     Public Function FirstStart() As frmFileCheck
         FreshMachine()
         Return StartMain()
+    End Function
+
+    ''' <summary>Drops files or folders onto a control: calls the form's DragDrop handler as Windows Forms does.</summary>
+    Public Sub Drop(frm As Form, handler As String, ParamArray paths() As String)
+        Dim data As New DataObject(DataFormats.FileDrop, paths)
+        Ui.Fire(frm, handler, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+    End Sub
+
+    ''' <summary>Registers a folder by dropping it onto the folder list, and selects it.</summary>
+    Public Sub RegisterFolder(frm As frmFileCheck, folder As String)
+        Drop(frm, "LstFolder_DragDrop", folder)
+        Pump()
+    End Sub
+
+    ''' <summary>A first start, the work folder registered, and 調査 run on it (answering Yes to its questions).</summary>
+    Public Function ScannedMain() As frmFileCheck
+        Dim frm = FirstStart()
+        RegisterFolder(frm, WorkFolder)
+        frm.CmdSerch.PerformClick()
+        Pump()
+        Return frm
     End Function
 
     ''' <summary>Makes a file with the given text under the work folder, and its folders.</summary>
