@@ -187,8 +187,9 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ' The Jet dialect the backends lack, outside quoted literals: #date# becomes a quoted date.
-        ' For SQLite also every date in a quoted literal takes the stored form. For MariaDB a LIKE
-        ' pattern gets an escape character no text holds, since '\' (paths) is no escape in Jet.
+        ' For SQLite also every date in a quoted literal takes the stored form. For MariaDB '\' in a
+        ' literal is doubled and a LIKE pattern gets an escape character no text holds, since '\'
+        ' (paths) is a plain character in Jet and SQL Server.
         Private Shared Function Translate(strSQL As String, bolSqlite As Boolean) As String
             Const cESCAPE As String = " ESCAPE CHAR(1)"
             Dim sb As New Text.StringBuilder()
@@ -214,7 +215,7 @@ Namespace Global.System.Data.OleDb
                         Exit Do
                     End If
                     Dim strText As String = strSQL.Substring(i + 1, j - i - 1)
-                    If bolSqlite Then strText = DateText(strText)
+                    If bolSqlite Then strText = DateText(strText) Else strText = strText.Replace("\", "\\")
                     sb.Append("'").Append(strText).Append("'")
                     i = j + 1
                 ElseIf c = "#"c AndAlso strSQL.IndexOf("#"c, i + 1) > 0 Then

@@ -20,12 +20,12 @@ if ! client -e 'SELECT 1' >/dev/null 2>&1; then
         mariadb-install-db --no-defaults --user="$ME" --datadir="$DIR/data" \
             --lower-case-table-names=1 >"$DIR/install.log" 2>&1
     fi
-    # text compares case-insensitively and '\' is a plain character in literals, as on SQL Server
+    # text compares case-insensitively and values convert loosely (no strict mode), as on SQL Server
     setsid mariadbd --no-defaults --user="$ME" --datadir="$DIR/data" --socket="$SOCK" \
         --pid-file="$DIR/mariadb.pid" --log-error="$DIR/error.log" \
         --bind-address=127.0.0.1 --port="$PORT" --lower-case-table-names=1 \
         --character-set-server=utf8mb4 --collation-server=utf8mb4_general_ci \
-        --sql-mode=NO_BACKSLASH_ESCAPES,NO_ENGINE_SUBSTITUTION \
+        --sql-mode=NO_ENGINE_SUBSTITUTION \
         </dev/null >/dev/null 2>&1 &
     i=0
     until client -e 'SELECT 1' >/dev/null 2>&1; do
