@@ -73,12 +73,13 @@ Module basFile
         Return strPath.Substring(mLastSeparator(strPath) + 1)
     End Function
 
-    ''' <summary>パスのフォルダ部分(区切りが先頭だけの時は "").</summary>
+    ''' <summary>パスのフォルダ部分(区切りが先頭だけの時は "\"、区切りがない時は "").</summary>
     Public Function pGetFilePathName2PathNameNet(ByVal strPath As String) As String
         If IsNothing(strPath) Then Return ""
         strPath = strPath.TrimEnd(mSEPARATOR)
         Dim intPos As Integer = mLastSeparator(strPath)
-        If intPos <= 0 Then Return ""
+        If intPos < 0 Then Return ""
+        If intPos = 0 Then Return strPath.Substring(0, 1)
         Return strPath.Substring(0, intPos)
     End Function
 

@@ -1391,7 +1391,7 @@ gpMDBGetSettingFolderTemplateNextInfo:
 
             strFileFullPathNm = infF.FullName
 
-            infF.FullName = infF.FullName.Replace(strFolder, "")
+            infF.FullName = infF.FullName.Replace(strFolder, "").Replace("/", "\")  ' Linux の区切り "/" も Windows と同じ "\" で登録
 
             If pIn2String(infF.Name, False, "", False).ToLower.IndexOf("~$") = 0 Then
                 bolDelete = True
@@ -1424,6 +1424,7 @@ gpMDBGetSettingFolderTemplateNextInfo:
 
                             If inftmp01.strfile_fullname_find = strWk_fullname_find Then
                                 lngFileID = inftmp01.lngFileId
+                                plngFileCountFind = plngFileCountFind + 1
 
                                 If bolAllSerach Then
                                     bolFind = True
@@ -1457,7 +1458,6 @@ gpMDBGetSettingFolderTemplateNextInfo:
                                     bolCheckFilesFind = True
 
                                     inftmp01.bolFindFile = True
-                                    plngFileCountFind = plngFileCountFind + 1
                                     infFiles.Item(lngcntwk) = inftmp01
 
                                 End If

@@ -139,16 +139,16 @@ Partial Public Class frmFileCheck
                 strMessage = strMessage & vbCrLf & "無効(非表示)のものが " & intInvalid.ToString & " 件ありました."
             End If
             strMessage = strMessage & vbCrLf & "同じフォルダを追加しますか?"
-            objRet = MessageBox.Show(Me, strMessage, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            objRet = MessageBox.Show(Me, strMessage, "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
             If objRet <> MsgBoxResult.No Then
                 intExist = 0
                 bolFind = False
             End If
         End If
 
-        If intExist = 0 Then
-            ' Only the first dropped item is added, and it is stored in lower case. The loop above
-            ' only counted duplicates among all dropped items.
+        If intExist = 0 And (File.GetAttributes(strFiles(0)) And FileAttributes.Directory) = FileAttributes.Directory Then
+            ' Only the first dropped item is added, if it is a folder, and it is stored in lower
+            ' case. The loop above only counted duplicates among all dropped items.
             Call pAddListBoxItem(strFiles(0).ToLower, LstFolder, False, False, True, False, False, False, True)
             strID = strFiles(0).ToLower
             intCheck = intCheck + 1
@@ -515,6 +515,7 @@ L42EXIT:
         ' Passing False keeps the current folder ID while the other fields are reset.
         If bolClearId = True Then
             txtFolderID.Text = ""
+            txtFolderSelectPrev.Text = ""
         End If
 
         txtFileExtend.Text = ""

@@ -617,7 +617,7 @@ Partial Public Class frmFileCheck
 
                             pPutLogListBox(" 99.変更はありませんでした.", False, lstLog)
 
-                            txtCountAll.Text = intCheckStep.ToString("#,0")
+                            txtCountAll.Text = lngFileCount.ToString("#,0")
 
                             ' With nothing inserted, updated or removed, the search dates are put
                             ' back so the run does not count as a new search.

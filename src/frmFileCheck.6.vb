@@ -145,6 +145,7 @@ Partial Public Class frmFileCheck
                     strMessageBox = strMessageBox & vbCrLf & " " & strFileName
                     MessageBox.Show(Me, strMessageBox, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
+                    pMDBWriteStatus(0, False)
                     Return eRetCode.failed
                 End If
             End If

@@ -69,6 +69,7 @@ Partial Public Class frmFileList
                 strSQL = strSQL & " t.* "
                 strSQL = strSQL & " From T_FILECOMMNET_EXT as t"
                 strSQL = strSQL & " Where t.file_id = " & strFileId
+                strSQL = strSQL & " And   t.invalid_flg = 0"                 '削除したコメントは除く
                 strSQL = strSQL & " Order by comment1,comment2 "
 
                 obj_OleCmd.CommandText = strSQL
@@ -255,7 +256,7 @@ Partial Public Class frmFileList
                     If pIn2Number(objGrid(COL_FILE_DELETE, iRow).Value) = 0 Then
                         objGrid.Rows(iRow).DefaultCellStyle.BackColor = Color.Gray
                         objGrid.Rows(iRow).DefaultCellStyle.ForeColor = Color.White
-                        objGrid(8, iRow).Value = "No File"
+                        objGrid(COL_確認状態, iRow).Value = "No File"
                     Else
 
                         Select Case FileNameRename
@@ -328,7 +329,7 @@ Partial Public Class frmFileList
                 strSQL = strSQL & " ,up_computer   = '" & Replace(pCompuerName, "'", "''") & "' "
                 strSQL = strSQL & " ,up_loginuser  = '" & Replace(pCompuerLogInUserName, "'", "''") & "' "
 
-                strSQL = strSQL & " Where folder_id = ?"
+                strSQL = strSQL & " Where file_id = ?"
 
                 obj_OleCmd.CommandText = strSQL
                 obj_OleCmd.Parameters.Clear()
@@ -466,7 +467,7 @@ Partial Public Class frmFileList
                                     strSQL = strSQL & " ,up_computer"
                                     strSQL = strSQL & " ) Values ("
                                     strSQL = strSQL & "  " & pIn2Number(obj_OleReader("file_id"))
-                                    strSQL = strSQL & " ,'" & Replace(strComment, "'", "''") & " '"
+                                    strSQL = strSQL & " ,'" & Replace(strComment, "'", "''") & "'"
                                     strSQL = strSQL & " ,''"
                                     strSQL = strSQL & " ,'----'"
                                     strSQL = strSQL & " , " & pINT_INVALID_OFF.ToString

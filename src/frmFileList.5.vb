@@ -489,7 +489,8 @@ Partial Public Class frmFileList
     End Sub
 #End Region
 
-    Private Sub CmbStatus_TextChanged(sender As Object, e As EventArgs) Handles cmbStatus.TextChanged
+    ' SelectedIndexChanged as well: Mono raises no TextChanged when a DropDownList item is picked.
+    Private Sub CmbStatus_TextChanged(sender As Object, e As EventArgs) Handles cmbStatus.TextChanged, cmbStatus.SelectedIndexChanged
         If mbolEvents = True Then Exit Sub
         ' Text changes made before mbolShown is set are ignored.
         If mbolShown = False Then Exit Sub

@@ -108,8 +108,7 @@ Partial Public Class frmFileList
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function CopyTemplateFile(ByVal intRowNo As Integer, ByRef rFileToFull As String) As eRetCode
-        ' Every path returns eRetCode.failed. The outcome shows only through rFileToFull and the
-        ' stored reference path.
+        ' Returns ok once the template has been copied; every other path returns failed.
         Dim bolRetC As eRetCode = eRetCode.failed
         Dim strMsg As String = ""
         Dim strTemplFolder As String = pAdd_PathFileNet(txtFileRefFolder.Text.Trim(), txtFileRefFolderTemplate.Text.Trim())
@@ -176,6 +175,7 @@ GoTo100:
             strMsg = "複写に失敗しました."
             GoTo ExitTry
         End If
+        bolRetC = eRetCode.ok
 
         ' Cells are filled only when the list selection matches the selected template name,
         ' ignoring case, and the file is XLSX.
@@ -355,7 +355,7 @@ ExitTry:
             objGrid.Rows(intRowNo).DefaultCellStyle.BackColor = Color.Gray
             objGrid.Rows(intRowNo).DefaultCellStyle.ForeColor = Color.White
 
-            objGrid(8, intRowNo).Value = "No File"
+            objGrid(COL_確認状態, intRowNo).Value = "No File"
             GoTo ExitTry
         Else
             ' Files judged executable by extension are never opened from here.
@@ -575,7 +575,8 @@ ExitTry:
             bolCellCheckFind = True
         End If
         Try
-            strFileID = pIn2String(objGrid(1, intRowNo).Value, False, "", False)
+            ' Same 7-digit ID prefix as [作成] and the related-file list.
+            strFileID = pIn2Number(objGrid(1, intRowNo).Value).ToString(pFORMAT_NUM7)
             strRefFileToNameWithID = strFileID & "_" & strRefFileNameOnly       '参照ファイル名 With ID
             strRefFileToFull = pAdd_PathFileNet(strCalcFileFolder, strRefFileToNameWithID)
 

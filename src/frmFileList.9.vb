@@ -290,7 +290,8 @@ Partial Public Class frmFileList
                     objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
             End Select
 
-            para.Width = sgnW
+            ' Windows Forms raises a width below MinimumWidth to it (hidden columns get 0); Mono throws.
+            para.Width = Math.Max(sgnW, para.MinimumWidth)
 
             If bolADD = False Then
             Else

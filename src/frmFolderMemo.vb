@@ -110,7 +110,7 @@ Public Class frmFolderMemo
 
 	End Sub
 
-	Private Sub TxtYMD_MaskChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtYMD.MaskChanged
+	Private Sub TxtYMD_MaskChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtYMD.TextChanged
 		mbolChangeData = True
 	End Sub
 
@@ -303,6 +303,8 @@ DSP_MSG:
 	End Function
 
 	Private Sub ClearControl()
+		' A cleared form holds a new memo, so the next save inserts.
+		txtMemoNo.Text = ""
 		TxtTitle.Text = ""
 		' A cleared form still gets today's date rather than a blank one.
 		TxtYMD.Text = Format(Now, "yyyy/MM/dd")

@@ -750,6 +750,8 @@ loope1:
                 objGrid(COL_COMMENT_READ, intRowNo).Value = objGrid(COL_COMMENT, intRowNo).Value   'コメント(説明) Read 
                 objGrid(COL_FOLDER_NAME, intRowNo).Value = pIn2String(objDr("FILE_FOLDERNAME3"), False, "", False)                           'フォルダ名
             Loop
+            ' The first row became current while still empty; its values are copied now.
+            Call SetCurrRowToTextBox(0)
             retValue = eRetCode.ok
 loope1:
             ' Also reached by GoTo when there are no rows, so the reader is closed on that path
@@ -897,8 +899,9 @@ loope1:
             objGrid(COL_確認状態, intRowNo).Value = arrySelect(0) & vbTab & arrySelect(1)
             ' The stored colours are read as Win32 COLORREF values, in which red sits in the low
             ' byte.
-            bk01 = System.Drawing.ColorTranslator.FromWin32(pIn2Number(pIn2Number(arrySelect(2))))
-            ft01 = System.Drawing.ColorTranslator.FromWin32(pIn2Number(pIn2Number(arrySelect(3))))
+            ' Colours never saved in M_DIV are empty; the cell then keeps black text on white.
+            If arrySelect(2).Length > 0 Then bk01 = System.Drawing.ColorTranslator.FromWin32(pIn2Number(pIn2Number(arrySelect(2))))
+            If arrySelect(3).Length > 0 Then ft01 = System.Drawing.ColorTranslator.FromWin32(pIn2Number(pIn2Number(arrySelect(3))))
             objGrid(COL_確認状態, intRowNo).Style.BackColor = bk01
             objGrid(COL_確認状態, intRowNo).Style.ForeColor = ft01
             If bolDate1 = False Then objGrid(COL_開始日時, intRowNo).Value = "" Else objGrid(COL_開始日時, intRowNo).Value = dtmNow.ToString(pFORMAT_DATE_YMDTIME)

@@ -1342,7 +1342,8 @@ Public Class frmSashi
                     '       新ファイル名やフルパスの更新をする場合
                     '-------------------------------------------------------------------------------
                     If bolChangeFileName Then
-                        strorg_file_Fullname = basFile.pAdd_PathFileNet(txtFileFolderSashi.Text, TxtFileCurr.Text).Trim
+                        ' Stored relative to the root, as the scan stores it (fixed: the full path was written).
+                        strorg_file_Fullname = basFile.pAdd_PathFileNet(txtFileFolderSashi.Text, TxtFileCurr.Text).Trim.Replace(TxtFolderRoot.Text, "").Replace("/", "\")
                         ' 半角の小文字にする
                         strFindFile_Fullname = StrConv(strorg_file_Fullname.ToLower().Trim(), VbStrConv.Narrow, 0)
 

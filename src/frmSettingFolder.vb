@@ -475,7 +475,7 @@ ExitSub:
 
             Else
                 'Templateフォルダネームへ入力
-                Me.txtFileRefFolderTemplate.Text = strWork.Replace(strFolderTop & "\", "")
+                Me.txtFileRefFolderTemplate.Text = strWork.Replace(strFolderTop & System.IO.Path.DirectorySeparatorChar, "")
                 intAdd = 1
                 'テンプレートファイル名を ListBoxへ表示
                 pSetTemplateFilesToListBox(fileNames(0), Me.lstFilesTemplate)

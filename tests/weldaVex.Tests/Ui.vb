@@ -56,7 +56,7 @@ Friend Module Ui
                           done.Set()
                       End Try
                   End Sub)
-        If Not done.Wait(TimeSpan.FromMinutes(5)) Then Throw New TimeoutException("the test body did not end")
+        If Not done.Wait(TimeSpan.FromMinutes(2)) Then Throw New TimeoutException("the test body did not end")
         If err IsNot Nothing Then ExceptionDispatchInfo.Capture(err).Throw()
     End Sub
 
@@ -67,12 +67,14 @@ Friend Module Ui
             Dim reply As Object = If(Replies.Count = 0, DialogResult.Yes, Replies.Dequeue())
             If frm.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
+                ' Mono's message box buttons are told apart by their text, not their DialogResult.
                 Dim buttons = frm.Controls.OfType(Of Button)().ToList()
-                Dim button = buttons.FirstOrDefault(Function(b) b.DialogResult = CType(reply, DialogResult))
+                Dim button = buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = reply.ToString())
                 If button Is Nothing Then button = buttons.First()
                 button.PerformClick()
             Else
-                CType(reply, Action(Of Form))(frm)
+                ' Run from the dialog's own message loop, so dialogs it opens are answered too.
+                frm.BeginInvoke(reply, frm)
             End If
         Next
     End Sub
