@@ -16,4 +16,16 @@ Public Class StartTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub WithoutADatabaseTheStartSaysItCouldNotConnect()
+        Ui.Run(Sub()
+                   App.FreshMachine()
+                   File.Delete(Path.Combine(App.ExeFolder, "fileCheck.mdb"))
+                   Dim frm = App.StartMain()
+                   Assert.Equal("MDBに接続できませんでした.", frm.lblMessageStatus.Text)
+                   Assert.Single(Ui.Messages)
+                   frm.Close()
+               End Sub)
+    End Sub
+
 End Class
