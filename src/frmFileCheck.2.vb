@@ -457,7 +457,7 @@ ExitSub:
         Dim vntMain As Integer
         Dim vntExtendSort As String
         Dim vntPick() As String
-        Dim ctlPic As CheckedListBox
+        Dim ctlPic As ListBox
 
         ' 拡張子をソートする。
         ' 重複データを削除する。
@@ -806,8 +806,6 @@ ExitSub:
 
     Private Sub CmbFontSize_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbFontSize.SelectedIndexChanged
         Dim intWk As Integer
-
-        If mbolEvents = True Then Exit Sub
 
         ' A blank or non-numeric size gives 0, which falls back to size 10.
         intWk = CInt(pIn2Number(CmbFontSize.Text))
