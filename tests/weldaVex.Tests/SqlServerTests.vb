@@ -59,6 +59,14 @@ Public Class SqlServerTests
                    Assert.Contains("調査が終了しました.", Ui.Messages)
                    Assert.Equal("\a.txt", ServerQuery("select file_fullname_org from T_FILEINFO")(0)(0))
                    Assert.Empty(App.Query("select * from T_FILEINFO"))
+                   Ui.Replies.Enqueue(Sub(f As Form)
+                                          CType(f, frmSettingSystem).chkSQLServer.Checked = False
+                                          CType(f, frmSettingSystem).CmdSave.PerformClick()
+                                      End Sub)
+                   frm.CmdSettingSystem.PerformClick()
+                   Ui.Pump()
+                   Assert.DoesNotContain("【Connect SQL Server】", frm.Text)
+                   Assert.Equal(0, frm.LstFolder.Items.Count)
                    frm.Close()
                End Sub)
     End Sub
