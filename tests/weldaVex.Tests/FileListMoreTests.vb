@@ -29,19 +29,11 @@ Public Class FileListMoreTests
 
     ''' <summary>Opens the list with「表示」(modal) and runs the body in it, searched; the list is closed after.</summary>
     Private Shared Sub ShowList(main As frmFileCheck, body As Action(Of frmFileList))
-        Dim err As Exception = Nothing
-        Ui.Replies.Enqueue(WhenIdle(Of frmFileList)(Sub(frm)
-                                                       Try
-                                                           frm.cmdSerachFile.PerformClick()
-                                                           body(frm)
-                                                       Catch ex As Exception
-                                                           err = ex
-                                                       Finally
-                                                           If Not frm.IsDisposed AndAlso frm.Visible Then frm.Close()
-                                                       End Try
-                                                   End Sub))
-        main.CmdFileList.PerformClick()
-        If err IsNot Nothing Then Throw New Exception(err.Message, err)
+        Ui.OnDialog(Of frmFileList)(Sub() main.CmdFileList.PerformClick(),
+                                    Sub(frm)
+                                        frm.cmdSerachFile.PerformClick()
+                                        body(frm)
+                                    End Sub)
     End Sub
 
     ''' <summary>An empty reference folder (beside the work folder) with a template folder "tpl" holding an xlsx template.</summary>

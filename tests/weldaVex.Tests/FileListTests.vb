@@ -1,4 +1,3 @@
-Imports System.Runtime.ExceptionServices
 
 ''' <summary>Jobs 1-12 of the file list (frmFileList), opened from the main window's 表示 button.</summary>
 Public Class FileListTests
@@ -27,24 +26,7 @@ Public Class FileListTests
     ''' still runs: the body waits on a timer for Shown's end (mbolEvents cleared), then the list closes.
     ''' </summary>
     Private Shared Sub OpenList(main As frmFileCheck, body As Action(Of frmFileList))
-        Dim err As ExceptionDispatchInfo = Nothing
-        Ui.Replies.Enqueue(New Action(Of Form)(
-            Sub(f)
-                Dim wait As New Timer With {.Interval = 50}
-                AddHandler wait.Tick, Sub()
-                                          If Not CBool(Ui.Field(f, "mbolShown")) OrElse CBool(Ui.Field(f, "mbolEvents")) Then Return
-                                          wait.Stop()
-                                          Try
-                                              body(CType(f, frmFileList))
-                                          Catch ex As Exception
-                                              err = ExceptionDispatchInfo.Capture(ex)
-                                          End Try
-                                          f.Close()
-                                      End Sub
-                wait.Start()
-            End Sub))
-        main.CmdFileList.PerformClick()
-        If err IsNot Nothing Then err.Throw()
+        Ui.OnDialog(Sub() main.CmdFileList.PerformClick(), body)
     End Sub
 
     ''' <summary>検索 (search); the file names listed, in grid order.</summary>

@@ -1,4 +1,3 @@
-Imports System.Runtime.ExceptionServices
 Imports ClosedXML.Excel
 
 ''' <summary>Jobs 1-6 of the file replacement (frmSashi, opened by the main window's 差換え) and frmHistory.</summary>
@@ -9,7 +8,7 @@ Public Class ReplaceTests
     Public Sub ListsTheReplacementFolderAndReadsTheSelectedFilesFileId()
         Ui.Run(Sub()
                    Dim main = Scanned("docs/report.xlsx")
-                   OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
+                   Ui.OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
                                          Sub(s)
                                              Assert.Equal({"#ファイルなし"}, s.LstFile.Items.Cast(Of String)())
                                              File.Copy(Path.Combine(App.WorkFolder, "docs", "report.xlsx"), Path.Combine(main.txtFolderSashi.Text, "report.xlsx"))
@@ -28,7 +27,7 @@ Public Class ReplaceTests
         Ui.Run(Sub()
                    Dim main = Scanned("docs/report.xlsx")
                    Dim report = Path.Combine(App.WorkFolder, "docs", "report.xlsx")
-                   OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
+                   Ui.OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
                                          Sub(s)
                                              App.Drop(s, "LstFile_DragDrop", report, Path.Combine(App.WorkFolder, "docs"))
                                              Assert.Equal("対象にフォルダが含まれていました.処理を中止します.", Ui.Messages.Last())
@@ -52,7 +51,7 @@ Public Class ReplaceTests
                    Dim folder = main.txtFolderSashi.Text
                    File.Copy(original, Path.Combine(folder, "report.xlsx"))
                    Edit(Path.Combine(folder, "report.xlsx"), "v2")
-                   OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
+                   Ui.OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
                                          Sub(s)
                                              s.LstFile.SelectedIndex = 0
                                              s.cmdFileList.PerformClick()
@@ -74,7 +73,7 @@ Public Class ReplaceTests
                    Dim main = Scanned("docs/report.xlsx")
                    Dim renamed = Path.Combine(App.WorkFolder, "docs", "report_v2.xlsx")
                    File.Copy(Path.Combine(App.WorkFolder, "docs", "report.xlsx"), Path.Combine(main.txtFolderSashi.Text, "report_v2.xlsx"))
-                   OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
+                   Ui.OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
                                          Sub(s)
                                              s.LstFile.SelectedIndex = 0
                                              s.cmdFileList.PerformClick()
@@ -83,7 +82,7 @@ Public Class ReplaceTests
                    Assert.False(File.Exists(Path.Combine(App.WorkFolder, "docs", "report.xlsx")))
                    Assert.Equal("FILE_ID:00001@00001/v1", Props(renamed))
                    Assert.Equal({"report_v2.xlsx", "\docs\report_v2.xlsx"}, App.Query("select file_name_org, file_fullname_org from T_FILEINFO where file_id = 1")(0))
-                   OnDialog(Of frmFileList)(AddressOf main.CmdFileList.PerformClick,
+                   Ui.OnDialog(Of frmFileList)(AddressOf main.CmdFileList.PerformClick,
                                             Sub(l)
                                                 l.cmdSerachFile.PerformClick()
                                                 Assert.Equal(renamed, l.objGrid.Item(28, 0).Value.ToString().Replace("\", "/"))
@@ -99,7 +98,7 @@ Public Class ReplaceTests
                    Dim folder = main.txtFolderSashi.Text
                    Dim idB = CLng(App.Query("select file_id from T_FILEINFO where file_fullname_org = '\b\report.xlsx'")(0)(0))
                    MakeXlsx(Path.Combine(folder, "report.xlsx"), "v2")
-                   OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
+                   Ui.OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
                                          Sub(s)
                                              s.LstFile.SelectedIndex = 0
                                              s.cmdFileList.PerformClick()
@@ -116,7 +115,7 @@ Public Class ReplaceTests
                    Assert.EndsWith("/v1", Props(Path.Combine(App.WorkFolder, "a", "report.xlsx")))
                    Assert.EndsWith("/v2", Props(Path.Combine(App.WorkFolder, "b", "report.xlsx")))
                    MakeXlsx(Path.Combine(folder, "report.xlsx"), "v3")
-                   OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
+                   Ui.OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
                                          Sub(s)
                                              Assert.False(s.chkDuplicate.Checked)
                                              s.chkDuplicate.Checked = True
@@ -137,7 +136,7 @@ Public Class ReplaceTests
                    Dim original = Path.Combine(App.WorkFolder, "docs", "report.xlsx")
                    Dim source = Path.Combine(main.txtFolderSashi.Text, "report.xlsx")
                    File.Copy(original, source)
-                   OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
+                   Ui.OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
                                          Sub(s)
                                              s.LstFile.SelectedIndex = 0
                                              s.cmdSashi.PerformClick()
@@ -162,7 +161,7 @@ Public Class ReplaceTests
                    Dim main = Scanned("docs/report.xlsx")
                    Dim folder = main.txtFolderSashi.Text
                    MakeXlsx(Path.Combine(folder, "memo.xlsx"), "new")
-                   OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
+                   Ui.OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
                                          Sub(s)
                                              s.ChkCopy.Checked = True
                                              s.LstFile.SelectedIndex = 0
@@ -192,7 +191,7 @@ Public Class ReplaceTests
                    Dim main = Scanned("docs/report.xlsx")
                    Dim folder = main.txtFolderSashi.Text
                    MakeXlsx(Path.Combine(folder, "report.xlsx"), "v2")
-                   OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
+                   Ui.OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
                                          Sub(s)
                                              s.ChkCopy.Checked = True
                                              s.LstFile.SelectedIndex = 0
@@ -216,7 +215,7 @@ Public Class ReplaceTests
         Ui.Run(Sub()
                    Dim main = Scanned("docs/report.xlsx", "docs/plan.xlsx")
                    Dim folder = main.txtFolderSashi.Text
-                   OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
+                   Ui.OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
                                          Sub(s)
                                              s.cmdAuto.PerformClick()
                                              Assert.Equal("ファイルが存在しません.", Ui.Messages.Single())
@@ -240,12 +239,12 @@ Public Class ReplaceTests
         Ui.Run(Sub()
                    Dim main = Scanned("docs/report.xlsx")
                    File.Copy(Path.Combine(App.WorkFolder, "docs", "report.xlsx"), Path.Combine(main.txtFolderSashi.Text, "report.xlsx"))
-                   OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
+                   Ui.OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
                                          Sub(s)
                                              s.LstFile.SelectedIndex = 0
                                              s.cmdFileList.PerformClick()
                                          End Sub)
-                   OnDialog(Of frmFileList)(AddressOf main.CmdFileList.PerformClick,
+                   Ui.OnDialog(Of frmFileList)(AddressOf main.CmdFileList.PerformClick,
                                             Sub(l)
                                                 l.cmdSerachFile.PerformClick()
                                                 l.objGrid.CurrentCell = l.objGrid.Item(6, 0)
@@ -286,32 +285,6 @@ Public Class ReplaceTests
         Ui.Messages.Clear()
         Return main
     End Function
-
-    ''' <summary>
-    ''' Opens a modal form; once its Shown has ended (it pumps messages, so the modal reply comes while it
-    ''' still runs) the body runs on it from a timer of its own, leaving Ui's timer free to answer the
-    ''' body's dialogs. Then the form closes and the body's failure is rethrown.
-    ''' </summary>
-    Private Shared Sub OnDialog(Of T As Form)(open As Action, body As Action(Of T))
-        Dim err As ExceptionDispatchInfo = Nothing
-        Ui.Replies.Enqueue(New Action(Of Form)(
-            Sub(f)
-                Dim wait As New Timer With {.Interval = 50}
-                AddHandler wait.Tick, Sub()
-                                          If Not CBool(Ui.Field(f, "mbolShown")) OrElse CBool(Ui.Field(f, "mbolEvents")) Then Return
-                                          wait.Stop()
-                                          Try
-                                              body(CType(f, T))
-                                          Catch ex As Exception
-                                              err = ExceptionDispatchInfo.Capture(ex)
-                                          End Try
-                                          f.Close()
-                                      End Sub
-                wait.Start()
-            End Sub))
-        open()
-        If err IsNot Nothing Then err.Throw()
-    End Sub
 
     Private Shared Sub MakeXlsx(full As String, text As String)
         Directory.CreateDirectory(Path.GetDirectoryName(full))

@@ -79,6 +79,32 @@ Friend Module Ui
         Next
     End Sub
 
+    ''' <summary>
+    ''' Opens a modal form; once its Shown has ended (it pumps messages, so the modal reply comes while it
+    ''' still runs) the body runs on it from a timer of its own, leaving Ui's timer free to answer the
+    ''' body's dialogs. Then the form closes and the body's failure is rethrown.
+    ''' </summary>
+    Public Sub OnDialog(Of T As Form)(open As Action, body As Action(Of T))
+        Dim err As ExceptionDispatchInfo = Nothing
+        Ui.Replies.Enqueue(New Action(Of Form)(
+            Sub(f)
+                Dim wait As New System.Windows.Forms.Timer With {.Interval = 50}
+                AddHandler wait.Tick, Sub()
+                                          If Not CBool(Ui.Field(f, "mbolShown")) OrElse CBool(Ui.Field(f, "mbolEvents")) Then Return
+                                          wait.Stop()
+                                          Try
+                                              body(CType(f, T))
+                                          Catch ex As Exception
+                                              err = ExceptionDispatchInfo.Capture(ex)
+                                          End Try
+                                          f.Close()
+                                      End Sub
+                wait.Start()
+            End Sub))
+        open()
+        If err IsNot Nothing Then err.Throw()
+    End Sub
+
     ''' <summary>Lets the form's queued events (Shown, timers) run.</summary>
     Public Sub Pump(Optional milliseconds As Integer = 300)
         Dim until = DateTime.Now.AddMilliseconds(milliseconds)
