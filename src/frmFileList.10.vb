@@ -593,14 +593,28 @@ continue_do0:
                 End If
 
                 If strComment1.Length > 0 Or strComment2.Length > 0 Then
-                    ' The comments are kept in T_FILECOMMNET_EXT (comment1, comment2), where the old
-                    ' T_FILECOMMENT columns were moved; a file passes when a valid comment holds
-                    ' either text. (Fixed: c.comment01..10 named an alias no query defined.)
-                    strWhere = strWhere & " AND t.file_id IN (SELECT c.file_id FROM T_FILECOMMNET_EXT as c WHERE c.invalid_flg = 0 AND (1 = 0"
-                    For Each strComment As String In {strComment1, strComment2}
-                        If strComment.Length > 0 Then strWhere = strWhere & " or c.comment1 like('%" & strComment & "%') or c.comment2 like('%" & strComment & "%')"
+                    strWhere = strWhere & " AND ("
+                    ' comment01 up to comment{COL_CHECKPOINT} are searched, with
+                    ' Index.ToString("00") giving the two-digit suffix; all terms are joined by OR
+                    ' inside one pair of parentheses.
+                    For Index As Integer = 1 To COL_CHECKPOINT
+                        If Index = 1 Then
+                            If strComment1.Length > 0 And strComment2.Length > 0 Then
+                                strWhere = strWhere & " c.comment" & Index.ToString("00") & " like('%" & strComment1 & "%') "
+                                strWhere = strWhere & " or c.comment" & Index.ToString("00") & " like('%" & strComment2 & "%') "
+                            Else
+                                If strComment1.Length > 0 And strComment2.Length = 0 Then
+                                    strWhere = strWhere & " c.comment" & Index.ToString("00") & " like('%" & strComment1 & "%') "
+                                Else
+                                    strWhere = strWhere & " c.comment" & Index.ToString("00") & " like('%" & strComment2 & "%') "
+                                End If
+                            End If
+                        Else
+                            strWhere = strWhere & " or c.comment" & Index.ToString("00") & " like('%" & strComment1 & "%') "
+                            strWhere = strWhere & " or c.comment" & Index.ToString("00") & " like('%" & strComment2 & "%') "
+                        End If
                     Next
-                    strWhere = strWhere & " ))"
+                    strWhere = strWhere & " )"
                 End If
 
                 For Index As Integer = 1 To 7

@@ -157,8 +157,8 @@ Public Class FileListTests
                                       SetRow("b.txt", "open_file_date = " & Day(-2, 12) & ", 状態 = '" & frm.ChkStatus05.Text & "'")
                                       SetRow("c.txt", "open_file_date = " & Day(-10, 12) & ", mk_date = " & Day(-10, 12))
                                       SetRow("d.txt", "up_date = " & Day(-5, 12))
-                                      App.Query("insert into T_FILECOMMNET_EXT (file_id, comment1, comment2, status, invalid_flg) select file_id, 'fix', 'the header', '----', 0 from T_FILEINFO where file_name_org = 'b.txt'")
-                                      App.Query("insert into T_FILECOMMNET_EXT (file_id, comment1, comment2, status, invalid_flg) select file_id, 'header', '', '----', 1 from T_FILEINFO where file_name_org = 'c.txt'")
+                                      App.Query("insert into T_FILECOMMENT (file_id, comment01) select file_id, 'fix the header' from T_FILEINFO where file_name_org = 'b.txt'")
+                                      App.Query("insert into T_FILECOMMENT (file_id, comment01) select file_id, 'other' from T_FILEINFO where file_name_org = 'c.txt'")
                                       frm.ChkToday.Checked = True
                                       Assert.Equal({"a.txt"}, Search(frm))
                                       frm.Chk3Day.Checked = True
