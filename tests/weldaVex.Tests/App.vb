@@ -60,13 +60,23 @@ Friend Module App
         Pump()
     End Sub
 
-    ''' <summary>A first start, the work folder registered, and 調査 run on it (answering Yes to its questions).</summary>
-    Public Function ScannedMain() As frmFileCheck
-        Dim frm = FirstStart()
-        RegisterFolder(frm, WorkFolder)
-        frm.CmdSerch.PerformClick()
-        Pump()
-        Return frm
+    ''' <summary>A first start with these files made in the work folder (.xlsx ones as workbooks), registered and scanned.</summary>
+    Public Function Scanned(ParamArray files() As String) As frmFileCheck
+        Dim main = App.FirstStart()
+        For Each f In files
+            If f.EndsWith(".xlsx") Then
+                Using book As New ClosedXML.Excel.XLWorkbook()
+                    book.AddWorksheet("s").Cell(1, 1).Value = f
+                    book.SaveAs(Path.Combine(App.WorkFolder, f))
+                End Using
+            Else
+                App.MakeFile(f)
+            End If
+        Next
+        App.RegisterFolder(main, App.WorkFolder)
+        main.CmdSerch.PerformClick()
+        Ui.Pump()
+        Return main
     End Function
 
     ''' <summary>Makes a file with the given text under the work folder, and its folders.</summary>

@@ -1,6 +1,5 @@
 Imports System.Drawing
 Imports System.Reflection
-Imports System.Runtime.ExceptionServices
 
 ''' <summary>
 ''' The dialogs' own jobs: folder view, folder memo, file types, status definitions (with colours
@@ -9,51 +8,9 @@ Imports System.Runtime.ExceptionServices
 ''' </summary>
 Public Class DialogTests
 
-    Private Shared mError As ExceptionDispatchInfo
-
-    ''' <summary>A first start with these files in the work folder, registered and scanned.</summary>
-    Private Shared Function Scanned(ParamArray files() As String) As frmFileCheck
-        Dim main = App.FirstStart()
-        For Each f In files
-            App.MakeFile(f)
-        Next
-        App.RegisterFolder(main, App.WorkFolder)
-        main.CmdSerch.PerformClick()
-        Ui.Pump()
-        Return main
-    End Function
-
-    ''' <summary>
-    ''' A reply for a modal dialog that runs once the dialog is idle (its Shown done), on its own timer
-    ''' so the dialogs it opens are answered; a failure is kept for Rethrow and closes the dialog.
-    ''' </summary>
-    Private Shared Function WhenIdle(body As Action(Of Form)) As Action(Of Form)
-        Return Sub(f)
-                   Dim wait As New Timer With {.Interval = 50}
-                   AddHandler wait.Tick, Sub()
-                                             Dim shown = f.GetType().GetField("mbolShown", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                             If shown IsNot Nothing AndAlso (Not CBool(shown.GetValue(f)) OrElse CBool(Ui.Field(f, "mbolEvents"))) Then Return
-                                             wait.Stop()
-                                             Try
-                                                 body(f)
-                                             Catch ex As Exception
-                                                 mError = ExceptionDispatchInfo.Capture(ex)
-                                                 f.Close()
-                                             End Try
-                                         End Sub
-                   wait.Start()
-               End Sub
-    End Function
-
-    Private Shared Sub Rethrow()
-        Dim err = mError
-        mError = Nothing
-        If err IsNot Nothing Then err.Throw()
-    End Sub
-
     ''' <summary>frmColor: picks the back and the font colour in the colour dialogs, then 決定 or 取消.</summary>
     Private Shared Function PickColours(back As Color, font As Color, ok As Boolean) As Action(Of Form)
-        Return WhenIdle(Sub(f)
+        Return Ui.WhenIdle(Sub(f)
                             Dim frm = CType(f, frmColor)
                             Ui.Replies.Enqueue(ColourDialog(back))
                             frm.CmdBackColor.PerformClick()
@@ -93,7 +50,7 @@ Public Class DialogTests
     <Fact>
     Public Sub FolderViewBrowsesByDepthFolderAndStatus()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "sub1\b.txt", "sub1\deep\c.txt", "sub1\deep\more\d.txt", "sub2\e.txt")
+                   Dim main = App.Scanned("a.txt", "sub1\b.txt", "sub1\deep\c.txt", "sub1\deep\more\d.txt", "sub2\e.txt")
                    App.Query("update T_FOLDER3 set 状態番号 = 5 where FILE_FOLDERNAME3 = '\sub2'")
                    Dim frm = FolderView(main)
                    Assert.Equal({"\", "\sub1", "\sub1\deep", "\sub2"}, Folders(frm))
@@ -121,7 +78,7 @@ Public Class DialogTests
     <Fact>
     Public Sub FolderCommentsAreSavedAndAnUnsavedCloseAsks()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "sub1\b.txt")
+                   Dim main = App.Scanned("a.txt", "sub1\b.txt")
                    Dim frm = FolderView(main)
                    Assert.True(frm.objGrid.Columns(4).ReadOnly)
                    frm.chkUpdate.Checked = True
@@ -147,7 +104,7 @@ Public Class DialogTests
     <Fact>
     Public Sub FolderStatusIsSavedWithItsTimes()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "sub1\b.txt")
+                   Dim main = App.Scanned("a.txt", "sub1\b.txt")
                    Dim frm = FolderView(main)
                    ' The first row is current on opening: its status is saved without a click.
                    frm.cmbStatus.SelectedIndex = 1
@@ -176,9 +133,9 @@ Public Class DialogTests
     <Fact>
     Public Sub DoubleClickingAFolderSearchesItInTheFileList()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "sub1\b.txt", "sub1\deep\c.txt", "sub2\d.txt")
+                   Dim main = App.Scanned("a.txt", "sub1\b.txt", "sub1\deep\c.txt", "sub2\d.txt")
                    Dim found As String = Nothing
-                   Ui.Replies.Enqueue(WhenIdle(Sub(f)
+                   Ui.Replies.Enqueue(Ui.WhenIdle(Sub(f)
                                                    Dim list = CType(f, frmFileList)
                                                    list.cmdFolderView.PerformClick()
                                                    Ui.Pump()
@@ -190,7 +147,7 @@ Public Class DialogTests
                                                    list.Close()
                                                End Sub))
                    main.CmdFileList.PerformClick()
-                   Rethrow()
+                   Ui.Rethrow()
                    Assert.Equal("\sub1\deep|c.txt", found)
                End Sub)
     End Sub
@@ -283,7 +240,7 @@ Public Class DialogTests
                        frm.txtDispNum.Text = "30"
                        Ui.Replies.Enqueue(PickColours(Color.Yellow, Color.Blue, True))
                        DoubleClick(frm.lblColor)
-                       Rethrow()
+                       Ui.Rethrow()
                        frm.cmdSave.PerformClick()
                        Assert.Equal({"Memo", 30L, "65535", "16711680", 0L}, App.Query("select FILE_TYPE_NM, DISP_NUM, COLOR_BACK, COLOR_FONT, INVALID_FLG from M_FILE_TYPE where FILE_TYPE_NO = 12")(0))
                        Assert.Equal({"", "追加"}, {frm.txtFileTypeNm.Text, frm.cmdSave.Text})
@@ -319,7 +276,7 @@ Public Class DialogTests
     <Fact>
     Public Sub StatusNamesAndColoursAreSavedAndFilesRenamed()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "b.txt")
+                   Dim main = App.Scanned("a.txt", "b.txt")
                    App.Query("update T_FILEINFO set 状態 = '10.依頼中(初回)', 状態番号 = 3 where file_name_org = 'a.txt'")
                    Dim frm = StatusDiv(main)
                    Assert.Equal({"10.依頼中(初回)", "00:処理中", "01:完了"}, {frm.txtDiv03.Text, frm.cmbDiv03flg.Text, frm.cmbDiv05flg.Text})
@@ -328,7 +285,7 @@ Public Class DialogTests
                    DoubleClick(frm.lbl03)
                    Ui.Replies.Enqueue(PickColours(Color.Red, Color.White, False))
                    DoubleClick(frm.lblToday)
-                   Rethrow()
+                   Ui.Rethrow()
                    Assert.Equal({back.ToArgb(), Color.Blue.ToArgb(), Color.LightGreen.ToArgb()}, {frm.lbl03.BackColor.ToArgb(), frm.lbl03.ForeColor.ToArgb(), frm.lblToday.BackColor.ToArgb()})
                    frm.txtDiv03.Text = "10.依頼中(一回目)"
                    DoubleClick(frm.lblSpace07)
@@ -350,7 +307,7 @@ Public Class DialogTests
     <Fact>
     Public Sub StatusChecksAreLoggedAndNothingIsSaved()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt")
+                   Dim main = App.Scanned("a.txt")
                    Dim frm = StatusDiv(main)
                    frm.txtDiv01.Text = " "
                    frm.txtDiv02.Text = "it's"
@@ -372,7 +329,7 @@ Public Class DialogTests
     <Fact>
     Public Sub DataCorrectionReappliesStatusNumbers()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "b.txt")
+                   Dim main = App.Scanned("a.txt", "b.txt")
                    App.Query("update T_FILEINFO set 状態 = '91.済(修正後)', 状態番号 = 0 where file_name_org = 'a.txt'")
                    Dim frm = StatusDiv(main)
                    Ui.Replies.Enqueue(DialogResult.No)
@@ -495,7 +452,7 @@ Public Class DialogTests
     <Fact>
     Public Sub ExtensionsMoveAndSaveReturnsTheText()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "b.bak", "c.tmp", "d.log")
+                   Dim main = App.Scanned("a.txt", "b.bak", "c.tmp", "d.log")
                    basFileCheck.pstrParaString = "bak"
                    Dim frm As New frmExtend
                    frm.panExtendList.Enabled = True
@@ -666,13 +623,13 @@ Public Class DialogTests
                    Dim main = App.FirstStart()
                    Dim frm = SettingSystem(main)
                    Dim seen As String = Nothing
-                   Ui.Replies.Enqueue(WhenIdle(Sub(f)
+                   Ui.Replies.Enqueue(Ui.WhenIdle(Sub(f)
                                                    Dim types = CType(f, frmFileType)
                                                    seen = String.Join("|", types.pintLeft = frm.Left, types.pintTop = frm.Top, frm.Visible, types.objGrid.Rows.Count)
                                                    types.cmdClose.PerformClick()
                                                End Sub))
                    frm.cmdEditFileType.PerformClick()
-                   Rethrow()
+                   Ui.Rethrow()
                    Assert.Equal("True|True|False|16", seen)
                    Assert.True(frm.Visible)
                End Sub)

@@ -3,30 +3,6 @@ Imports ClosedXML.Excel
 ''' <summary>Jobs 13-23 of the file list (frmFileList), opened from the main window's「表示」.</summary>
 Public Class FileListMoreTests
 
-    ''' <summary>A first start with the given files in the work folder, registered and scanned.</summary>
-    Private Shared Function Scanned(ParamArray files() As String) As frmFileCheck
-        Dim main = App.FirstStart()
-        For Each f In files
-            App.MakeFile(f)
-        Next
-        App.RegisterFolder(main, App.WorkFolder)
-        main.CmdSerch.PerformClick()
-        Ui.Pump()
-        Return main
-    End Function
-
-    ''' <summary>A reply that acts on a modal form once its start-up (Shown, which pumps messages) is over.</summary>
-    Private Shared Function WhenIdle(Of T As Form)(act As Action(Of T)) As Action(Of Form)
-        Return Sub(frm)
-                   Dim idle As EventHandler = Nothing
-                   idle = Sub()
-                              RemoveHandler Application.Idle, idle
-                              If frm.Visible Then act(CType(frm, T))
-                          End Sub
-                   AddHandler Application.Idle, idle
-               End Sub
-    End Function
-
     ''' <summary>Opens the list with「表示」(modal) and runs the body in it, searched; the list is closed after.</summary>
     Private Shared Sub ShowList(main As frmFileCheck, body As Action(Of frmFileList))
         Ui.OnDialog(Of frmFileList)(Sub() main.CmdFileList.PerformClick(),
@@ -59,12 +35,12 @@ Public Class FileListMoreTests
     <Fact>
     Public Sub RelatedDocumentsAreCopiedFromTheTemplateAndFilled()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "b.txt")
+                   Dim main = App.Scanned("a.txt", "b.txt")
                    Dim refFolder = FileListMoreTests.RefFolder("check.xlsx")
                    Dim ids As New Dictionary(Of String, String)
                    ShowList(main, Sub(frm)
                                       ' Template settings (frmSettingFolder, opened by「テンプレート」in the「関連設定」panel).
-                                      Ui.Replies.Enqueue(WhenIdle(Of frmSettingFolder)(Sub(dlg)
+                                      Ui.Replies.Enqueue(Ui.WhenIdle(Of frmSettingFolder)(Sub(dlg)
                                                                                          App.Drop(dlg, "txtFileRefFolder_DragDrop", refFolder)
                                                                                          App.Drop(dlg, "txtFileRefFolderTemplate_DragDrop", Path.Combine(refFolder, "tpl"))
                                                                                          App.Drop(dlg, "txtFileTemplateDefault_DragDrop", Path.Combine(refFolder, "tpl", "check.xlsx"))
@@ -113,7 +89,7 @@ Public Class FileListMoreTests
         Ui.Run(Sub()
                    Dim name = "welda_list_" & Process.GetCurrentProcess().Id
                    Dim file = Path.Combine(basFile.pGetPath2DeskTop(), name & "_" & Now.ToString("yyyyMMdd") & ".xlsx")
-                   ShowList(Scanned("a.txt", "sub/b.txt"),
+                   ShowList(App.Scanned("a.txt", "sub/b.txt"),
                             Sub(frm)
                                 Dim before = Ui.Messages.Count
                                 frm.cmdFileSetting.PerformClick()
@@ -156,7 +132,7 @@ Public Class FileListMoreTests
     <Fact>
     Public Sub ReplacementHistoryOpensOnlyForReplacedFiles()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "b.txt")
+                   Dim main = App.Scanned("a.txt", "b.txt")
                    main.CmdFileSashiSetting.PerformClick()
                    main.CmdCreateFolderSashi.PerformClick()
                    App.Query("update T_FILEINFO set 差換え回数=2 where file_name_org='b.txt'")
@@ -179,7 +155,7 @@ Public Class FileListMoreTests
     <Fact>
     Public Sub SameNameSearchAndCloseSavesStateAndClosesChildren()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "sub/a.txt", "b.txt")
+                   Dim main = App.Scanned("a.txt", "sub/a.txt", "b.txt")
                    ShowList(main, Sub(frm)
                                       Pick(frm, "a.txt")
                                       frm.objMenuSerch.PerformClick()
@@ -209,7 +185,7 @@ Public Class FileListMoreTests
     <Fact>
     Public Sub ExplorerAndPropertiesOfTheSelectedFile()
         Ui.Run(Sub()
-                   Dim main = Scanned("sub/b.txt")
+                   Dim main = App.Scanned("sub/b.txt")
                    main.CmdFileSashiSetting.PerformClick()
                    main.CmdCreateFolder.PerformClick()
                    ShowList(main, Sub(frm)
@@ -228,9 +204,9 @@ Public Class FileListMoreTests
     <Fact>
     Public Sub StatusDefinitionsReloadTheStatusNames()
         Ui.Run(Sub()
-                   ShowList(Scanned("a.txt"), Sub(frm)
+                   ShowList(App.Scanned("a.txt"), Sub(frm)
                                                   Dim folderId = ""
-                                                  Ui.Replies.Enqueue(WhenIdle(Of frmStatusDiv)(Sub(dlg)
+                                                  Ui.Replies.Enqueue(Ui.WhenIdle(Of frmStatusDiv)(Sub(dlg)
                                                                                                  folderId = dlg.txtFolderID.Text
                                                                                                  dlg.txtDiv01.Text = "一次確認"
                                                                                                  dlg.CmdSave.PerformClick()
@@ -240,7 +216,7 @@ Public Class FileListMoreTests
                                                   Assert.Equal(frm.txtFolderID.Text, folderId)
                                                   Assert.Equal("一次確認", frm.ChkStatus01.Text)
                                                   Assert.Equal("一次確認", frm.objMenuSelect01.Text)
-                                                  Ui.Replies.Enqueue(WhenIdle(Of frmStatusDiv)(Sub(dlg)
+                                                  Ui.Replies.Enqueue(Ui.WhenIdle(Of frmStatusDiv)(Sub(dlg)
                                                                                                  dlg.txtDiv02.Text = "二次確認"
                                                                                                  dlg.CmdSave.PerformClick()
                                                                                                  dlg.CmdClose.PerformClick()
@@ -255,7 +231,7 @@ Public Class FileListMoreTests
     <Fact>
     Public Sub FolderMemoAndFolderViewOpenModeless()
         Ui.Run(Sub()
-                   ShowList(Scanned("a.txt", "sub/b.txt"), Sub(frm)
+                   ShowList(App.Scanned("a.txt", "sub/b.txt"), Sub(frm)
                                                                frm.cmdFolderMemo.PerformClick()
                                                                Dim memo = Application.OpenForms.OfType(Of frmFolderMemo).Single()
                                                                Assert.True(memo.Visible And Not memo.Modal)
@@ -273,11 +249,11 @@ Public Class FileListMoreTests
     <Fact>
     Public Sub TemplateSettingsAndLayout()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt")
+                   Dim main = App.Scanned("a.txt")
                    Dim refFolder = FileListMoreTests.RefFolder("list.xlsx")
                    ShowList(main, Sub(frm)
                                       Dim inputs = ""
-                                      Ui.Replies.Enqueue(WhenIdle(Of frmSettingFolder)(Sub(dlg)
+                                      Ui.Replies.Enqueue(Ui.WhenIdle(Of frmSettingFolder)(Sub(dlg)
                                                                                          inputs = dlg.txtFolderID.Text & "|" & dlg.TxtFolderRoot.Text.Trim
                                                                                          App.Drop(dlg, "txtFileRefFolder_DragDrop", refFolder)
                                                                                          App.Drop(dlg, "txtFileRefFolderTemplate_DragDrop", Path.Combine(refFolder, "tpl"))

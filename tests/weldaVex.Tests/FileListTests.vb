@@ -2,25 +2,6 @@
 ''' <summary>Jobs 1-12 of the file list (frmFileList), opened from the main window's 表示 button.</summary>
 Public Class FileListTests
 
-    ''' <summary>A first start with these files made in the work folder, registered and scanned.</summary>
-    Private Shared Function Scanned(ParamArray files() As String) As frmFileCheck
-        Dim main = App.FirstStart()
-        For Each f In files
-            If f.EndsWith(".xlsx") Then
-                Using book As New ClosedXML.Excel.XLWorkbook()
-                    book.AddWorksheet("s").Cell(1, 1).Value = f
-                    book.SaveAs(Path.Combine(App.WorkFolder, f))
-                End Using
-            Else
-                App.MakeFile(f)
-            End If
-        Next
-        App.RegisterFolder(main, App.WorkFolder)
-        main.CmdSerch.PerformClick()
-        Ui.Pump()
-        Return main
-    End Function
-
     ''' <summary>
     ''' 表示 opens the list modally. Its Shown pumps messages, so the modal reply can come while Shown
     ''' still runs: the body waits on a timer for Shown's end (mbolEvents cleared), then the list closes.
@@ -73,7 +54,7 @@ Public Class FileListTests
     <Fact>
     Public Sub OpeningMigratesOldCommentsOnceAndSeedsCommentStatuses()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt")
+                   Dim main = App.Scanned("a.txt")
                    App.Query("insert into T_FILECOMMENT (file_id, comment01, comment03) values (1, 'old note', 'third')")
                    Dim scanMessages = Ui.Messages.Count
                    For i = 1 To 2
@@ -94,7 +75,7 @@ Public Class FileListTests
     <Fact>
     Public Sub SearchConditionsNarrowTheList()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "sub/b.txt", "sub/deep/c.doc", "other/subx/d.txt")
+                   Dim main = App.Scanned("a.txt", "sub/b.txt", "sub/deep/c.doc", "other/subx/d.txt")
                    SetRow("a.txt", "file_find_flg = 0")
                    SetRow("b.txt", "差換え回数 = 2")
                    SetRow("c.doc", "BOOK_MARK_NM = 'k1'")
@@ -147,7 +128,7 @@ Public Class FileListTests
     <Fact>
     Public Sub SearchByDatesStatusesAndComments()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "b.txt", "c.txt", "d.txt")
+                   Dim main = App.Scanned("a.txt", "b.txt", "c.txt", "d.txt")
                    App.Query("update M_FOLDER set 調査回数 = 2")
                    main.LstFolder.SelectedIndex = -1
                    main.LstFolder.SelectedIndex = 0
@@ -189,7 +170,7 @@ Public Class FileListTests
     <Fact>
     Public Sub SearchAsksAboveTenThousandRowsCanStopAndSaysWhenNothingMatches()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt")
+                   Dim main = App.Scanned("a.txt")
                    App.Query("with recursive n(i) as (select 1 union all select i + 1 from n where i < 10001) " &
                              "insert into T_FILEINFO (file_id, folder_id, file_name_org, file_name_find, file_fullname_org, file_foldername_org, file_find_flg) " &
                              "select 100 + i, 1, 'x' || i || '.txt', 'x' || i || '.txt', '\x' || i || '.txt', '\', 1 from n")
@@ -217,7 +198,7 @@ Public Class FileListTests
     <Fact>
     Public Sub WhereListRemovesNameHistoryEntries()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "b.txt", "c.txt")
+                   Dim main = App.Scanned("a.txt", "b.txt", "c.txt")
                    OpenList(main, Sub(frm)
                                       frm.cmdWhereClearName.PerformClick()
                                       Assert.Equal("条件は設定されていません.", Ui.Messages.Last())
@@ -246,7 +227,7 @@ Public Class FileListTests
     <Fact>
     Public Sub FolderTreeListsAFoldersFiles()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "sub/b.txt", "sub/deep/c.txt")
+                   Dim main = App.Scanned("a.txt", "sub/b.txt", "sub/deep/c.txt")
                    OpenList(main, Sub(frm)
                                       frm.ChkTree.Checked = True
                                       Assert.True(frm.lstFolder.Visible)
@@ -266,7 +247,7 @@ Public Class FileListTests
     <Fact>
     Public Sub FindInListMovesToTheNextMatch()
         Ui.Run(Sub()
-                   Dim main = Scanned("plan1.txt", "memo.txt", "plan2.txt")
+                   Dim main = App.Scanned("plan1.txt", "memo.txt", "plan2.txt")
                    OpenList(main, Sub(frm)
                                       Search(frm)
                                       frm.txtFileNm.Text = "PLAN"
@@ -285,7 +266,7 @@ Public Class FileListTests
     <Fact>
     Public Sub OpeningAFileChecksItAndRecordsTheOpenDate()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "b.txt", "gone.txt", "tool.exe")
+                   Dim main = App.Scanned("a.txt", "b.txt", "gone.txt", "tool.exe")
                    Dim change = Path.Combine(App.WorkFolder, "_chg")
                    Directory.CreateDirectory(change)
                    File.WriteAllText(Path.Combine(change, CInt(Cell("b.txt", "file_id")).ToString("00000") & "_b.txt"), "copy")
@@ -324,7 +305,7 @@ Public Class FileListTests
     <Fact>
     Public Sub CopyToChangeFolderStampsTheSubject()
         Ui.Run(Sub()
-                   Dim main = Scanned("book.xlsx")
+                   Dim main = App.Scanned("book.xlsx")
                    main.ChkFileID.Checked = True
                    main.LstFolder.SelectedIndex = 0
                    Dim change = Path.Combine(App.WorkFolder, "_chg")
@@ -351,7 +332,7 @@ Public Class FileListTests
     <Fact>
     Public Sub StatusAndFileTypeAreSetSinglyAndInBulk()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "b.txt", "c.txt")
+                   Dim main = App.Scanned("a.txt", "b.txt", "c.txt")
                    OpenList(main, Sub(frm)
                                       Assert.False(frm.objMenuFileCopy.Available)
                                       Search(frm)
@@ -383,7 +364,7 @@ Public Class FileListTests
     <Fact>
     Public Sub DocumentPropertiesAreWrittenAndTheDatesKept()
         Ui.Run(Sub()
-                   Dim main = Scanned("doc.xlsx", "x.txt")
+                   Dim main = App.Scanned("doc.xlsx", "x.txt")
                    Dim full = Path.Combine(App.WorkFolder, "doc.xlsx")
                    Dim written As New DateTime(2020, 1, 2, 3, 4, 5)
                    File.SetLastWriteTime(full, written)
@@ -416,7 +397,7 @@ Public Class FileListTests
     <Fact>
     Public Sub FileCommentsAreAddedEditedAndDeleted()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "b.txt")
+                   Dim main = App.Scanned("a.txt", "b.txt")
                    OpenList(main, Sub(frm)
                                       frm.cmdComment.PerformClick()
                                       Assert.Equal(" データが表示されていない...", frm.lblMessageStatus.Text)
@@ -459,7 +440,7 @@ Public Class FileListTests
     <Fact>
     Public Sub FavouritePhrasesAreKeptPickedAndDeleted()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt")
+                   Dim main = App.Scanned("a.txt")
                    OpenList(main, Sub(frm)
                                       Search(frm)
                                       frm.cmdComment.PerformClick()
@@ -491,7 +472,7 @@ Public Class FileListTests
     <Fact>
     Public Sub CheckpointNoteIsSavedAndCleared()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt")
+                   Dim main = App.Scanned("a.txt")
                    OpenList(main, Sub(frm)
                                       Search(frm)
                                       Dim row = Pick(frm, "a.txt")
@@ -516,7 +497,7 @@ Public Class FileListTests
     <Fact>
     Public Sub BookmarksAreSavedClearedAndOptimised()
         Ui.Run(Sub()
-                   Dim main = Scanned("a.txt", "b.txt")
+                   Dim main = App.Scanned("a.txt", "b.txt")
                    OpenList(main, Sub(frm)
                                       Search(frm)
                                       Pick(frm, "a.txt")

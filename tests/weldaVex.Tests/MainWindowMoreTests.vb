@@ -139,7 +139,7 @@ Public Class MainWindowMoreTests
     <Fact>
     Public Sub ExitSavesAndTheNextStartRestores()
         Ui.Run(Sub()
-                   Dim frm = App.ScannedMain()
+                   Dim frm = App.Scanned()
                    Dim entry = frm.LstFolder.Text
                    frm.CmbFontSize.SelectedIndex = 2
                    frm.cmdFolderExclusion.PerformClick()

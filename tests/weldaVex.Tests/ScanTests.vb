@@ -151,7 +151,7 @@ Public Class ScanTests
     <Fact>
     Public Sub BackUpCopiesTheDatabaseAndReconnects()
         Ui.Run(Sub()
-                   Dim frm = App.ScannedMain()
+                   Dim frm = App.Scanned()
                    Ui.Messages.Clear()
                    frm.cmdBackUpMDB.PerformClick()
                    Dim copy = Path.Combine(App.SettingFolder, "BackUp", Now.ToString("yyyyMMdd") & "_fileCheck.mdb")

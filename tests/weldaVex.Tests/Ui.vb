@@ -79,30 +79,51 @@ Friend Module Ui
         Next
     End Sub
 
+    Private mError As ExceptionDispatchInfo
+
     ''' <summary>
-    ''' Opens a modal form; once its Shown has ended (it pumps messages, so the modal reply comes while it
-    ''' still runs) the body runs on it from a timer of its own, leaving Ui's timer free to answer the
-    ''' body's dialogs. Then the form closes and the body's failure is rethrown.
+    ''' A reply for a modal dialog that runs once the dialog is idle (its Shown done, when it has one),
+    ''' on its own timer so the dialogs it opens are answered; a failure is kept for Rethrow and closes
+    ''' the dialog.
     ''' </summary>
-    Public Sub OnDialog(Of T As Form)(open As Action, body As Action(Of T))
-        Dim err As ExceptionDispatchInfo = Nothing
-        Ui.Replies.Enqueue(New Action(Of Form)(
-            Sub(f)
-                Dim wait As New System.Windows.Forms.Timer With {.Interval = 50}
-                AddHandler wait.Tick, Sub()
-                                          If Not CBool(Ui.Field(f, "mbolShown")) OrElse CBool(Ui.Field(f, "mbolEvents")) Then Return
-                                          wait.Stop()
-                                          Try
-                                              body(CType(f, T))
-                                          Catch ex As Exception
-                                              err = ExceptionDispatchInfo.Capture(ex)
-                                          End Try
-                                          f.Close()
-                                      End Sub
-                wait.Start()
-            End Sub))
-        open()
+    Public Function WhenIdle(body As Action(Of Form)) As Action(Of Form)
+        Return Sub(f)
+                   Dim wait As New System.Windows.Forms.Timer With {.Interval = 50}
+                   AddHandler wait.Tick, Sub()
+                                             Dim shown = f.GetType().GetField("mbolShown", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                             If shown IsNot Nothing AndAlso (Not CBool(shown.GetValue(f)) OrElse CBool(Field(f, "mbolEvents"))) Then Return
+                                             wait.Stop()
+                                             Try
+                                                 body(f)
+                                             Catch ex As Exception
+                                                 mError = ExceptionDispatchInfo.Capture(ex)
+                                                 f.Close()
+                                             End Try
+                                         End Sub
+                   wait.Start()
+               End Sub
+    End Function
+
+    ''' <summary>WhenIdle for a body that takes the dialog as its own form type.</summary>
+    Public Function WhenIdle(Of T As Form)(body As Action(Of T)) As Action(Of Form)
+        Return WhenIdle(Sub(f As Form) body(CType(f, T)))
+    End Function
+
+    ''' <summary>Rethrows the failure of a WhenIdle body.</summary>
+    Public Sub Rethrow()
+        Dim err = mError
+        mError = Nothing
         If err IsNot Nothing Then err.Throw()
+    End Sub
+
+    ''' <summary>Opens a modal form, runs the body on it once it is idle, closes it, and rethrows the body's failure.</summary>
+    Public Sub OnDialog(Of T As Form)(open As Action, body As Action(Of T))
+        Replies.Enqueue(WhenIdle(Of T)(Sub(f)
+                                           body(f)
+                                           f.Close()
+                                       End Sub))
+        open()
+        Rethrow()
     End Sub
 
     ''' <summary>Lets the form's queued events (Shown, timers) run.</summary>
