@@ -89,8 +89,13 @@ Friend Module App
 
     ''' <summary>Reads rows of the program's database file directly.</summary>
     Public Function Query(sql As String) As List(Of Object())
+        Return Query(New SqliteConnection("Data Source=" & Path.Combine(SettingFolder, "fileCheck.mdb")), sql)
+    End Function
+
+    ''' <summary>Reads rows through a connection of its own, which it closes.</summary>
+    Public Function Query(conn As Common.DbConnection, sql As String) As List(Of Object())
         Dim rows As New List(Of Object())
-        Using conn As New SqliteConnection("Data Source=" & Path.Combine(SettingFolder, "fileCheck.mdb"))
+        Using conn
             conn.Open()
             Using cmd = conn.CreateCommand()
                 cmd.CommandText = sql

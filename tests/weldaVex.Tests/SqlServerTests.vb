@@ -6,20 +6,7 @@ Public Class SqlServerTests
     Private Const SERVER As String = "Server=127.0.0.1;Port=3307;Database=filecheck;User ID=filecheck;Password=filecheck"
 
     Private Shared Function ServerQuery(sql As String) As List(Of Object())
-        Dim rows As New List(Of Object())
-        Using conn As New MySqlConnection(SERVER)
-            conn.Open()
-            Using cmd As New MySqlCommand(sql, conn)
-                Using rd = cmd.ExecuteReader()
-                    While rd.Read()
-                        Dim row(rd.FieldCount - 1) As Object
-                        rd.GetValues(row)
-                        rows.Add(row)
-                    End While
-                End Using
-            End Using
-        End Using
-        Return rows
+        Return App.Query(New MySqlConnection(SERVER), sql)
     End Function
 
     ''' <summary>System settings: fills the SQL Server fields, runs 接続テスト and saves.</summary>
