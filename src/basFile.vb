@@ -439,6 +439,10 @@ Module basFile
         Try
             Dim psi As New ProcessStartInfo(strPath)
             psi.UseShellExecute = True
+            If Environment.OSVersion.Platform <> PlatformID.Win32NT Then
+                psi = New ProcessStartInfo("xdg-open", """" & strPath.Replace("\", "/") & """")
+                psi.UseShellExecute = False
+            End If
             Process.Start(psi)
         Catch ex As Exception
         End Try

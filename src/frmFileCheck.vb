@@ -268,7 +268,7 @@ Partial Public Class frmFileCheck
         Dim strfullPath As String = "http://docs.example/files/FILECHECK.pdf"
         ' A failure to open the help document is ignored.
         Try
-            Call Process.Start(strfullPath)
+            Call pOpenExplorer(strfullPath)
         Catch ex As Exception
         End Try
     End Sub

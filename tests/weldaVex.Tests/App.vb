@@ -15,11 +15,22 @@ Friend Module App
     ''' </summary>
     Public ReadOnly WorkFolder As String = Path.Combine("/tmp", "weldavex_work_" & Process.GetCurrentProcess().Id)
 
+    ''' <summary>Where the xdg-open that FreshMachine puts first on the PATH writes each path it is handed.</summary>
+    Public ReadOnly OpenLog As String = WorkFolder & "_opened.log"
+
     ''' <summary>Clears what earlier starts left and puts the template database beside the exe.</summary>
     Public Sub FreshMachine()
         For Each folder In {SettingFolder, Path.Combine(ExeFolder, "log"), WorkFolder}
             If Directory.Exists(folder) Then Directory.Delete(folder, True)
         Next
+        File.Delete(OpenLog)
+        Dim bin = WorkFolder & "_bin"
+        If Not Directory.Exists(bin) Then
+            Directory.CreateDirectory(bin)
+            File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> " & OpenLog & vbLf)
+            Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
+            Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
+        End If
         Directory.CreateDirectory(WorkFolder)
         Dim template = Path.Combine(ExeFolder, "fileCheck.mdb")
         If File.Exists(template) Then File.Delete(template)
@@ -77,6 +88,16 @@ Friend Module App
         main.CmdSerch.PerformClick()
         Ui.Pump()
         Return main
+    End Function
+
+    ''' <summary>The paths handed to xdg-open since the fresh start, once count of them arrived or after 10 s (each runs apart, in any order).</summary>
+    Public Function Opened(count As Integer) As String()
+        Dim until = Now.AddSeconds(10)
+        Do
+            Dim lines = If(File.Exists(OpenLog), File.ReadAllLines(OpenLog), {})
+            If lines.Length >= count OrElse Now > until Then Return lines
+            Pump(100)
+        Loop
     End Function
 
     ''' <summary>Makes a file with the given text under the work folder, and its folders.</summary>

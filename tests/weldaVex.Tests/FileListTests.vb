@@ -292,6 +292,7 @@ Public Class FileListTests
                                       Pick(frm, "b.txt")
                                       Ui.Fire(frm, "objGrid_DoubleClick")
                                       Assert.Equal("変更フォルダにファイルが存在します." & vbNewLine & "変更フォルダのファイルを開きますか?", Ui.Messages.Last())
+                                      Assert.Equal({Path.Combine(App.WorkFolder, "a.txt"), Path.Combine(change, "00001_b.txt")}.OrderBy(Function(p) p), App.Opened(2).OrderBy(Function(p) p))
                                   End Sub)
                    Assert.Equal(0L, Cell("gone.txt", "file_find_flg"))
                    Assert.True(File.GetAttributes(Path.Combine(App.WorkFolder, "a.txt")).HasFlag(FileAttributes.ReadOnly))

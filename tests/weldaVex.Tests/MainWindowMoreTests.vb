@@ -43,7 +43,7 @@ Public Class MainWindowMoreTests
                End Sub)
     End Sub
 
-    ''' <summary>Job 17: the open buttons hand their paths on; 条件 creates Setting\&lt;id&gt; first.</summary>
+    ''' <summary>Job 17: the open buttons hand their paths to xdg-open; 条件 creates Setting\&lt;id&gt; first.</summary>
     <Fact>
     Public Sub DataLocationsOpen()
         Ui.Run(Sub()
@@ -56,6 +56,8 @@ Public Class MainWindowMoreTests
                    frm.cmdAccess.PerformClick()
                    frm.objMenuFolderOpen.PerformClick()
                    Assert.Empty(Ui.Messages)
+                   Assert.Equal({Path.Combine(App.SettingFolder, frm.txtFolderID.Text), App.WorkFolder, Path.Combine(App.ExeFolder, "log"),
+                                 Path.Combine(App.SettingFolder, "fileCheck.mdb"), App.WorkFolder}.OrderBy(Function(p) p), App.Opened(5).OrderBy(Function(p) p))
                End Sub)
     End Sub
 
@@ -125,13 +127,14 @@ Public Class MainWindowMoreTests
                End Sub)
     End Sub
 
-    ''' <summary>Job 23: ? hands the help address on and ignores a failure.</summary>
+    ''' <summary>Job 23: ? hands the help address to xdg-open.</summary>
     <Fact>
-    Public Sub HelpDoesNotFail()
+    Public Sub HelpOpensTheHelpAddress()
         Ui.Run(Sub()
                    Dim frm = App.FirstStart()
                    frm.cmdHelp.PerformClick()
                    Assert.Empty(Ui.Messages)
+                   Assert.Equal({"http://docs.example/files/FILECHECK.pdf"}, App.Opened(1))
                End Sub)
     End Sub
 

@@ -141,6 +141,7 @@ Public Class ScanTests
                    Dim list = Path.Combine(App.SettingFolder, "daoExtension.txt")
                    frm.cmdDAOExtention.PerformClick()
                    Assert.Contains("xlsx", File.ReadAllLines(list))
+                   Assert.Equal({list}, App.Opened(1))
                    File.WriteAllLines(list, {"# Word", "docx"})
                    frm.CmdSerch.PerformClick()
                    Assert.Equal("", App.Query("select DSO_タイトル from T_FILEINFO where file_name_org='book.xlsx'")(0)(0))
