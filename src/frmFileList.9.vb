@@ -200,78 +200,78 @@ Partial Public Class frmFileList
 
             para.Width = objGraphics.MeasureString(strWork, Me.Font).Width
 
-            objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+            objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
             Select Case para.Index
                 Case COL_FILE_ID
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 1)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                 Case COL_確認日
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 1.6)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_確認状態
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 1.3)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_CHECKPOINT
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 2)
                     para.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_FILEOPEN
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 2.5)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_COPY
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 1)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                 Case COL_関連F
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 1)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                 Case COL_FILE_NM
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 5)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_FILE_TYPE
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 2)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_COMMENT
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 1)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                 Case COL_拡張子
                     ' These columns are measured on a fixed four-character text, not on their own
                     ' header, so header wording does not change their default width. 0.75 of it
                     ' gives the extension column about three characters.
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString("項目分類", Me.Font).Width * 0.75)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_ファイル属性タイトル
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString("項目分類", Me.Font).Width * 2)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_ファイル属性件名, COL_ファイル属性作成者, COL_ファイル属性会社名
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString("項目分類", Me.Font).Width * 2)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_ファイル属性項目分類
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString("項目分類", Me.Font).Width * 2)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_ファイル属性コメント
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString("項目分類", Me.Font).Width * 2)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_重複件数, COL_差換回数, COL_ファイル読取専用
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 1)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                 Case COL_FILE_VERSION, COL_FILE_COMP
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 2)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_FILE_著作権, COL_FILE_商標, COL_FILE_製品名
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 2)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_BOOKMARK, COL_しおり
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 2)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_COMMENT_PUT, COL_FOLDER, COL_FOLDER_SHORT,
                      COL_FILEFULL_SHORT, COL_FILEFULL, COL_FILE_EDIT, COL_FILE_DELETE,
                      COL_SINGLE_FLG, COL_FOLDER_ID, COL_確認日PREV, COL_状態PREV
                     para.Visible = False
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_FOLDER_ROOT
                     para.Visible = False
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 ' Colour and flag columns stay hidden unless debug mode is on. Their default width
                 ' is still computed, so they show at a usable size when made visible.
                 Case COL_背景色,
@@ -284,10 +284,10 @@ Partial Public Class frmFileList
                         para.Visible = False
                     End If
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width * 2)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case Else
                     If sgnW = 0 Then sgnW = (objGraphics.MeasureString(strWork, Me.Font).Width)
-                    objGrid.Columns(para.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(para.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             End Select
 
             ' Windows Forms raises a width below MinimumWidth to it (hidden columns get 0); Mono throws.
@@ -389,12 +389,12 @@ Partial Public Class frmFileList
             Select Case para.Index
                 Case COL_F_FILE_TYPE_NM
                     sgnW = 200
-                    para.CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    para.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_F_FILE_TYPE_NO
                     ' The code column is hidden but still holds the number for each file type row.
                     para.Visible = False
                     sgnW = 200
-                    para.CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    para.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case Else
             End Select
             para.Width = sgnW

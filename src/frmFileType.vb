@@ -623,33 +623,33 @@ EndProc:
                 Case COL_FILE_TYPE_NM    ' 0
                     sngColSize = 200
                     ' 左揃え
-                    objGrid.Columns(col.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(col.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
                 Case COL_DISP_NUM         ' 1
                     sngColSize = 30
                     ' 中央揃え
-                    objGrid.Columns(col.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                    objGrid.Columns(col.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
                 Case COL_背景色          ' 2
                     sngColSize = 100
                     ' 左揃え
-                    objGrid.Columns(col.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(col.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
                 Case COL_文字色          ' 3
                     sngColSize = 100
                     ' 左揃え
-                    objGrid.Columns(col.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objGrid.Columns(col.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
                 Case COL_削除            ' 4
                     sngColSize = 50
                     ' 中央揃え
-                    objGrid.Columns(col.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                    objGrid.Columns(col.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
                 Case COL_FILE_TYPE_NO    ' 5
                     objGrid.Visible = pbolDebugMode
                     sngColSize = 50
                     ' 中央揃え
-                    objGrid.Columns(col.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                    objGrid.Columns(col.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
 
             End Select

@@ -427,24 +427,24 @@ loope1:
             Select Case objCol.Index
                 Case COL_変更
                     sngColwidth = 25
-                    objCol.CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                    objCol.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                 Case COL_NUM
                     sngColwidth = 25
-                    objCol.CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                    objCol.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                 Case COL_確認状態                        '  20170309
                     sngColwidth = 90
-                    objCol.CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objCol.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 Case COL_FOLDER_NAME_VIEW
                     sngColwidth = 200
-                    objCol.CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objCol.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                     objCol.DefaultCellStyle.WrapMode = DataGridViewTriState.True
                 Case COL_開始日時, COL_完了日時
                     sngColwidth = 90
-                    objCol.CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objCol.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                     objCol.DefaultCellStyle.WrapMode = DataGridViewTriState.True
                 Case COL_COMMENT
                     sngColwidth = 200
-                    objCol.CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    objCol.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                     ' The comment column is editable only while chkUpdate is checked.
                     objCol.ReadOnly = If(chkUpdate.Checked = False, True, False)
                     If chkUpdate.Checked = False Then

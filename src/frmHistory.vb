@@ -277,21 +277,21 @@ Public Class frmHistory
                 ' Below it is scaled per column: 1x, 1.5x and 4x.
                 strWork = objGrid.Columns(.Index).HeaderCell.Value & "あ"
                 .Width = grph.MeasureString(strWork, Me.Font).Width
-                objGrid.Columns(.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                objGrid.Columns(.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
                 Select Case .Index
                     Case COL_履歴NO
                         .Width = grph.MeasureString(strWork, Me.Font).Width * 1
-                        objGrid.Columns(.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                        objGrid.Columns(.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                     Case COL_処理日
                         .Width = grph.MeasureString(strWork, Me.Font).Width * 1.5
-                        objGrid.Columns(.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                        objGrid.Columns(.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                     Case COL_FILE_FROM, COL_FILE_TO
                         .Width = grph.MeasureString(strWork, Me.Font).Width * 4
-                        objGrid.Columns(.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                        objGrid.Columns(.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                     Case Else
                         .Visible = False
-                        objGrid.Columns(.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                        objGrid.Columns(.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
                 End Select
             End With

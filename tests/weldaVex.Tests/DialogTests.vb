@@ -105,6 +105,11 @@ Public Class DialogTests
     Public Sub FolderStatusIsSavedWithItsTimes()
         Ui.Run(Sub()
                    Dim main = App.Scanned("a.txt", "sub1\b.txt")
+                   Dim div As New basFileCheck.pinfStatusDiv
+                   basFileCheck.pSetDivDefault(div)
+                   div.strFolderId = main.txtFolderID.Text
+                   basFileCheck.pMDBInsertM_DIV(div)
+                   App.Query("update M_DIV set DIV01_COLOR = '16777215', DIV05_COLOR = '255'")
                    Dim frm = FolderView(main)
                    ' The first row is current on opening: its status is saved without a click.
                    frm.cmbStatus.SelectedIndex = 1
@@ -121,6 +126,7 @@ Public Class DialogTests
                    Assert.Equal(5L, row(0))
                    Assert.IsType(Of DateTime)(row(1))
                    Assert.StartsWith("90:済(修正なし)", CStr(frm.objGrid(2, 1).Value))
+                   Assert.Equal(Color.White, frm.objGrid(2, 0).Style.BackColor)
                    frm.cmdSerachFolder.PerformClick()
                    Assert.Equal({"\", "1"}, {frm.txtFolderName.Text, frm.cmbStatus.SelectedIndex.ToString()})
                    frm.objGrid.CurrentCell = frm.objGrid(3, 1)
@@ -221,7 +227,7 @@ Public Class DialogTests
                End Sub)
     End Sub
 
-    ''' <summary>frmFileType job: checks, a colour from frmColor, 追加; (debug mode) a row picked, 無効 and 更新; クリア.</summary>
+    ''' <summary>frmFileType job: checks, a colour from frmColor, 追加 (only its row takes it); (debug mode) a row picked, 無効 and 更新; クリア.</summary>
     <Fact>
     Public Sub FileTypesAreCheckedAddedAndUpdated()
         Ui.Run(Sub()
@@ -244,6 +250,7 @@ Public Class DialogTests
                        frm.cmdSave.PerformClick()
                        Assert.Equal({"Memo", 30L, "65535", "16711680", 0L}, App.Query("select FILE_TYPE_NM, DISP_NUM, COLOR_BACK, COLOR_FONT, INVALID_FLG from M_FILE_TYPE where FILE_TYPE_NO = 12")(0))
                        Assert.Equal({"", "追加"}, {frm.txtFileTypeNm.Text, frm.cmdSave.Text})
+                       Assert.Equal(1, frm.objGrid.Rows.Cast(Of DataGridViewRow)().Count(Function(r) r.Cells(0).Style.BackColor.ToArgb() = Color.Yellow.ToArgb()))
                        frm.objGrid.CurrentCell = frm.objGrid(0, 3)
                        Assert.Equal({"Shell", "更新"}, {frm.txtFileTypeNm.Text, frm.cmdSave.Text})
                        frm.chkInvalidflg.Checked = True

@@ -361,6 +361,23 @@ Public Class FileListTests
                End Sub)
     End Sub
 
+    ''' <summary>Job 7: each status colours only its own files' 確認状態 cells; a file with none keeps the default.</summary>
+    <Fact>
+    Public Sub StatusColoursOnlyTheirOwnCells()
+        Ui.Run(Sub()
+                   Dim main = App.Scanned("a.txt", "b.txt", "c.txt")
+                   SetRow("a.txt", "状態 = '01', 状態番号 = 1")
+                   SetRow("b.txt", "状態 = '02', 状態番号 = 2")
+                   App.Query("insert into M_DIV (folder_id, div01_flg, div02_flg, div03_flg, div04_flg, div05_flg, div06_flg, div07_flg, DIV01_COLOR, DIV02_COLOR) values (1, 0, 0, 0, 0, 0, 0, 0, '255', '65280')")
+                   OpenList(main, Sub(frm)
+                                      Search(frm)
+                                      Dim colours = {"a.txt", "b.txt", "c.txt"}.Select(Function(n) frm.objGrid.Item(5, Array.IndexOf(Listed(frm), n)).Style.BackColor).ToArray()
+                                      Assert.NotEqual(colours(0), colours(1))
+                                      Assert.Equal(Drawing.Color.Empty, colours(2))
+                                  End Sub)
+               End Sub)
+    End Sub
+
     ''' <summary>Job 8: 属性更新 writes title, FILE_ID subject, a blank comment and read-only into the document, keeps its dates, updates T_FILEINFO and the history.</summary>
     <Fact>
     Public Sub DocumentPropertiesAreWrittenAndTheDatesKept()
