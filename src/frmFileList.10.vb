@@ -593,28 +593,13 @@ continue_do0:
                 End If
 
                 If strComment1.Length > 0 Or strComment2.Length > 0 Then
-                    strWhere = strWhere & " AND ("
-                    ' comment01 up to comment{COL_CHECKPOINT} are searched, with
-                    ' Index.ToString("00") giving the two-digit suffix; all terms are joined by OR
-                    ' inside one pair of parentheses.
-                    For Index As Integer = 1 To COL_CHECKPOINT
-                        If Index = 1 Then
-                            If strComment1.Length > 0 And strComment2.Length > 0 Then
-                                strWhere = strWhere & " c.comment" & Index.ToString("00") & " like('%" & strComment1 & "%') "
-                                strWhere = strWhere & " or c.comment" & Index.ToString("00") & " like('%" & strComment2 & "%') "
-                            Else
-                                If strComment1.Length > 0 And strComment2.Length = 0 Then
-                                    strWhere = strWhere & " c.comment" & Index.ToString("00") & " like('%" & strComment1 & "%') "
-                                Else
-                                    strWhere = strWhere & " c.comment" & Index.ToString("00") & " like('%" & strComment2 & "%') "
-                                End If
-                            End If
-                        Else
-                            strWhere = strWhere & " or c.comment" & Index.ToString("00") & " like('%" & strComment1 & "%') "
-                            strWhere = strWhere & " or c.comment" & Index.ToString("00") & " like('%" & strComment2 & "%') "
-                        End If
+                    ' A file passes when one of its valid comments (T_FILECOMMNET_EXT comment1 or
+                    ' comment2) holds either text.
+                    strWhere = strWhere & " AND t.file_id IN (SELECT file_id FROM T_FILECOMMNET_EXT WHERE invalid_flg = 0 AND (1 = 0"
+                    For Each strComment As String In {strComment1, strComment2}
+                        If strComment.Length > 0 Then strWhere = strWhere & " or comment1 like('%" & strComment & "%') or comment2 like('%" & strComment & "%')"
                     Next
-                    strWhere = strWhere & " )"
+                    strWhere = strWhere & " ))"
                 End If
 
                 For Index As Integer = 1 To 7

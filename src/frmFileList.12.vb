@@ -99,18 +99,14 @@ Partial Public Class frmFileList
             strSQL_Part1 &= " ,f.COLOR_BACK "
             strSQL_Part1 &= " ,f.COLOR_FONT "
 
-            ' Access SQL needs the first joins in parentheses when another join follows. The comment
-            ' conditions of GetSQLWhere read c.comment01..10 (fixed: the alias c was joined nowhere).
-            strSQL_Part2 = " From (("
+            ' Access SQL needs the first join in parentheses when a second join follows.
+            strSQL_Part2 = " From ("
             strSQL_Part2 &= " T_FILEINFO as t"
             strSQL_Part2 &= "     LEFT OUTER JOIN M_FOLDER as m"
             strSQL_Part2 &= "        ON t.folder_id = m.folder_id"
             strSQL_Part2 &= "  ) "
             strSQL_Part2 &= "     LEFT OUTER JOIN M_FILE_TYPE as f"
             strSQL_Part2 &= "        ON t.FILE_TYPE_NO = f.FILE_TYPE_NO"
-            strSQL_Part2 &= "  ) "
-            strSQL_Part2 &= "     LEFT OUTER JOIN T_FILECOMMENT as c"
-            strSQL_Part2 &= "        ON t.file_id = c.file_id"
 
             'Where句 を取得 ( メインテーブル は t )
             strSQL_Part3 = GetSQLWhere(True)
@@ -120,7 +116,7 @@ Partial Public Class frmFileList
             strSQL = "SELECT "
             ' The count and the listing share the same FROM and WHERE parts, so the confirmation
             ' figure matches what the listing query selects at that moment.
-            strSQL &= " COUNT(t.file_id) as 件数"
+            strSQL &= " COUNT(file_id) as 件数"
             strSQL &= vbCrLf & " " & strSQL_Part2
             strSQL &= vbCrLf & " " & strSQL_Part3
 

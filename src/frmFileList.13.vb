@@ -204,8 +204,8 @@ Partial Public Class frmFileList
                 '変更行以外はスキップ
                 If intRowNoCurr = -1 Then
                     CommentStatus = pIn2String(objGrid(0, iRow).Value)
-                    If CommentStatus.Length = 0 Then
-                        bolMessageCancel = True  'コメントなし
+                    If CommentStatus <> mMSG_変更 Then
+                        bolMessageCancel = True  '変更なし
                     Else
                         If CommentStatus = mMSG_変更 Then
                             bolMessageCancel = False

@@ -672,6 +672,7 @@ Partial Public Class frmFileList
         Call basCommForm.pEnabledCommandBoutton(Me, True, False, True)
         Me.objGrid.Cursor = Me.Cursor
         Call basComm.pDoevents()
+        mbolEvents = False
 
         Return
     End Sub

@@ -124,7 +124,7 @@ Public Class FileListTests
                End Sub)
     End Sub
 
-    ''' <summary>Job 2: opened today / 3 days / updated today / latest additions, status presets and comments narrow the list.</summary>
+    ''' <summary>Job 2: opened today / 3 days / updated today / latest additions, status presets and live comments narrow the list.</summary>
     <Fact>
     Public Sub SearchByDatesStatusesAndComments()
         Ui.Run(Sub()
@@ -138,8 +138,8 @@ Public Class FileListTests
                                       SetRow("b.txt", "open_file_date = " & Day(-2, 12) & ", 状態 = '" & frm.ChkStatus05.Text & "'")
                                       SetRow("c.txt", "open_file_date = " & Day(-10, 12) & ", mk_date = " & Day(-10, 12))
                                       SetRow("d.txt", "up_date = " & Day(-5, 12))
-                                      App.Query("insert into T_FILECOMMENT (file_id, comment01) select file_id, 'fix the header' from T_FILEINFO where file_name_org = 'b.txt'")
-                                      App.Query("insert into T_FILECOMMENT (file_id, comment01) select file_id, 'other' from T_FILEINFO where file_name_org = 'c.txt'")
+                                      App.Query("insert into T_FILECOMMNET_EXT (file_id, comment1, comment2, invalid_flg) select file_id, c1, c2, f from T_FILEINFO join " &
+                                                "(select 'b.txt' n, 'fix the header' c1, '' c2, 0 f union all select 'b.txt', 'p.2', 'header', 0 union all select 'c.txt', 'other', '', 0 union all select 'd.txt', 'head', '', 1) on file_name_org = n")
                                       frm.ChkToday.Checked = True
                                       Assert.Equal({"a.txt"}, Search(frm))
                                       frm.Chk3Day.Checked = True
@@ -223,7 +223,7 @@ Public Class FileListTests
                End Sub)
     End Sub
 
-    ''' <summary>Job 3: ツリー shows the folders; clicking one lists its files; 「-」 reloads the folders.</summary>
+    ''' <summary>Job 3: ツリー shows the folders; clicking one lists its files; 「-」 reloads the folders and 検索 still works.</summary>
     <Fact>
     Public Sub FolderTreeListsAFoldersFiles()
         Ui.Run(Sub()
@@ -239,6 +239,8 @@ Public Class FileListTests
                                       App.Query("insert into T_FOLDER3 (FOLDER_ID, FILE_FOLDERNAME3, ファイル数, 階層数3) values (1, '\new', 0, 1)")
                                       frm.cmdRefrashTree.PerformClick()
                                       Assert.Contains(frm.lstFolder.Items.Cast(Of String)(), Function(s) s.StartsWith("\new < 0 >"))
+                                      frm.cmbName.Text = "zzz"
+                                      Assert.Empty(Search(frm))
                                   End Sub)
                End Sub)
     End Sub
@@ -329,11 +331,12 @@ Public Class FileListTests
                End Sub)
     End Sub
 
-    ''' <summary>Job 7: 一括登録 sets one file's status at once and TYPE its file type; with 複数 several rows wait for 保存.</summary>
+    ''' <summary>Job 7: 一括登録 sets one file's status at once and TYPE its file type; with 複数 several rows wait for 保存, which writes only them.</summary>
     <Fact>
     Public Sub StatusAndFileTypeAreSetSinglyAndInBulk()
         Ui.Run(Sub()
-                   Dim main = App.Scanned("a.txt", "b.txt", "c.txt")
+                   Dim main = App.Scanned("a.txt", "b.txt", "c.txt", "d.txt", "e.txt")
+                   SetRow("d.txt", "状態 = '済', 状態番号 = 5, 確認日 = '2026-01-02 03:04:05'")
                    OpenList(main, Sub(frm)
                                       Assert.False(frm.objMenuFileCopy.Available)
                                       Search(frm)
@@ -356,7 +359,8 @@ Public Class FileListTests
                                       Assert.Equal(DBNull.Value, Cell("b.txt", "状態"))
                                       frm.cmdSave.PerformClick()
                                       Assert.Equal("変更分を一括更新します.", Ui.Messages.Last())
-                                      Assert.Equal({frm.ChkStatus02.Text, frm.ChkStatus02.Text, ""}, {"b.txt", "c.txt", "a.txt"}.Select(Function(n) Cell(n, "状態")))
+                                      Assert.Equal({frm.ChkStatus02.Text, frm.ChkStatus02.Text, "", DBNull.Value}, {"b.txt", "c.txt", "a.txt", "e.txt"}.Select(Function(n) Cell(n, "状態")))
+                                      Assert.Equal(New DateTime(2026, 1, 2, 3, 4, 5), Cell("d.txt", "確認日"))
                                   End Sub)
                End Sub)
     End Sub
