@@ -152,6 +152,7 @@ ExitSub:
         ' Reset before the dialog, so that only a copy done in this session refreshes the counts.
         pCopyFileNew = False
         frmSashi.ShowDialog()
+        frmSashi.Dispose()
         Me.Visible = True
 
         If pCopyFileNew = True Then
@@ -187,6 +188,7 @@ ExitSub:
         frmSetting.pintTop = Me.Top
         Me.Visible = False
         frmSetting.ShowDialog()
+        frmSetting.Dispose()
         Me.Visible = True
 
         ' The settings are reloaded from the database so that changes made in the dialog take
@@ -270,6 +272,7 @@ ExitSub:
 
         Me.Visible = False
         frmSettingFolder.ShowDialog()
+        frmSettingFolder.Dispose()
 
         pDoevents()
 
@@ -529,6 +532,7 @@ ExitSub:
         frm.txtFileExclusionExtend.Text = strEXTENDList
         frm.txtRead.Text = strEXTENDList
         frm.ShowDialog()
+        frm.Dispose()
 
         If strEXTENDList = pstrParaString Then
         Else

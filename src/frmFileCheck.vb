@@ -562,6 +562,7 @@ Partial Public Class frmFileCheck
         ' The main form is hidden while the modal dialog is open and shown again when it closes.
         Me.Visible = False
         frmF.ShowDialog()
+        frmF.Dispose()
         Me.Visible = True
 
     End Sub
@@ -634,6 +635,7 @@ Partial Public Class frmFileCheck
         frmF.txtTitle.Text = SplitBuf(0).Trim
         Me.Visible = False
         frmF.ShowDialog()
+        frmF.Dispose()
         Me.Visible = True
 
         ' pbolChangeData is raised by the dialog when something was saved. Only then is the list
@@ -662,6 +664,7 @@ Partial Public Class frmFileCheck
 
         Me.Visible = False
         frmF.ShowDialog()
+        frmF.Dispose()
         ' The reload happens while this form is still hidden. CmdFind_Click returns without
         ' reloading if the busy flag is set.
         If pbolChangeData = True Then
@@ -787,6 +790,7 @@ Partial Public Class frmFileCheck
             End If
 
             Call frmF.ShowDialog()
+            frmF.Dispose()
             Me.Visible = True
 
         End If

@@ -931,6 +931,7 @@ Partial Public Class frmFileList
         ' closes.
         Me.Visible = False
         frmFolder.ShowDialog()
+        frmFolder.Dispose()
         Call basComm.pDoevents()
         Me.Visible = True
         ' Folder settings and templates are reloaded only when basFileCheck.pbolUpdateSetting is

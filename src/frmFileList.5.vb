@@ -549,6 +549,7 @@ Partial Public Class frmFileList
 
             pbolChangeData = False
             objFrmWhereList.ShowDialog()
+            objFrmWhereList.Dispose()
 
             If pbolChangeData = True Then
                 If iMax <> pintstrName Then
@@ -722,6 +723,7 @@ Partial Public Class frmFileList
 
         objFrmStatusDiv.txtFolderID.Text = txtFolderID.Text
         objFrmStatusDiv.ShowDialog()
+        objFrmStatusDiv.Dispose()
         If pReloadStatusDiv = True Then
             pShowMessageLabel(Me, Me.lblMessage, True, "準備中です...", 3)
             MDBSetStatusDivlist(txtFolderID.Text)

@@ -281,6 +281,7 @@ EndProc:
         ' ShowDialog blocks until the dialog closes. The label then takes whatever colours are in
         ' pColorBack and pColorFont at that point.
         frm.ShowDialog()
+        frm.Dispose()
 
         objLbl.BackColor = pColorBack
         objLbl.ForeColor = pColorFont

@@ -343,6 +343,7 @@ Public Class frmSettingSystem
 
         '  画面を開く
         sForm.ShowDialog()
+        sForm.Dispose()
         Call basComm.pDoevents()
 
         ' フォームを表示

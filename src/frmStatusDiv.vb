@@ -338,6 +338,7 @@ Public Class frmStatusDiv
         objFrm.lblActive.BackColor = objLbl.BackColor
         objFrm.lblActive.ForeColor = objLbl.ForeColor
         objFrm.ShowDialog()
+        objFrm.Dispose()
         ' These label colours are what ChkForm saves, so a change here is kept only after Save.
         objLbl.BackColor = pColorBack
         objLbl.ForeColor = pColorFont

@@ -189,6 +189,24 @@ Public Class MainWindowTests
                End Sub)
     End Sub
 
+    ''' <summary>Jobs 6 and 7: the title and root-folder dialogs are disposed once closed (Mono would finalise them later, on its own thread, and end the program).</summary>
+    <Fact>
+    Public Sub ClosedDialogsAreDisposed()
+        Ui.Run(Sub()
+                   Dim frm = TwoFolders()
+                   Dim dialogs As New List(Of Form)
+                   For Each button As Button In {frm.cmdSettingFolderTitle, frm.CmdChangeRootFolder}
+                       Ui.Replies.Enqueue(New Action(Of Form)(Sub(f)
+                                                                   dialogs.Add(f)
+                                                                   f.Close()
+                                                               End Sub))
+                       button.PerformClick()
+                   Next
+                   Assert.Equal({"frmSettingFolderTitle", "frmRootFolder"}, dialogs.Select(Function(f) f.GetType().Name))
+                   Assert.All(dialogs, Sub(f) Assert.True(f.IsDisposed))
+               End Sub)
+    End Sub
+
     ''' <summary>Job 8: work folders are created under the root, dropped, cleared, each saved in M_FOLDER.</summary>
     <Fact>
     Public Sub WorkFoldersAreCreatedDroppedAndCleared()
