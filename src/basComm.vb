@@ -116,11 +116,7 @@ Module basComm
 
     ''' <summary>rText に改行区切りで strAdd を追加する.</summary>
     Public Sub pAddTextCRLF(ByRef rText As String, ByVal strAdd As String)
-        If IsNothing(rText) OrElse rText.Length = 0 Then
-            rText = strAdd
-        Else
-            rText = rText & vbCrLf & strAdd
-        End If
+        pAddString(strAdd, rText, False, True)
     End Sub
 
     ''' <summary>

@@ -132,8 +132,7 @@ Module basCommForm
     Public Sub pAddCheckedListBoxItem(ByVal strItem As String, ByVal clb As CheckedListBox,
                                       ByVal bolNoDuplicate As Boolean, ByVal b4 As Boolean, ByVal b5 As Boolean,
                                       ByVal b6 As Boolean, ByVal b7 As Boolean)
-        If bolNoDuplicate AndAlso clb.Items.Contains(strItem) Then Exit Sub
-        clb.Items.Add(strItem)
+        pAddListBoxItem(strItem, clb, bolNoDuplicate)
     End Sub
 
     ''' <summary>描画を止める(pControlRedrawOn で再開).</summary>

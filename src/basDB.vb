@@ -26,14 +26,29 @@ Module basDB
                                     strUser As String, strPassword As String, _
                                     bolOption As Boolean, strOption As String) As eRetCode
 
-        pOLEDBConnectDB = eRetCode.failed
+        Return pOLEDBOpen("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strFile & ";", rConn)
 
-        Dim objConn As OleDbConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strFile & ";")
+    End Function
+
+    '********************************************************************************
+    '* [機能]
+    '*   接続文字列で新しい接続を開く
+    '* [引数]
+    '*   strConnect     接続文字列
+    '*   rConn          成功時、開いた新しい接続 (失敗時は元のまま)
+    '* [戻値]
+    '*   eRetCode.ok / eRetCode.failed
+    '********************************************************************************
+    Public Function pOLEDBOpen(strConnect As String, ByRef rConn As OleDbConnection) As eRetCode
+
+        pOLEDBOpen = eRetCode.failed
+
+        Dim objConn As OleDbConnection = New OleDbConnection(strConnect)
 
         Try
             objConn.Open()
             rConn = objConn
-            pOLEDBConnectDB = eRetCode.ok
+            pOLEDBOpen = eRetCode.ok
         Catch ex As Exception
             objConn.Dispose()
         End Try

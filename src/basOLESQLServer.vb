@@ -18,8 +18,6 @@ Module basOLESQLServer
                                            strPassword As String, ByRef rConn As OleDbConnection, _
                                            bolOption As Boolean) As eRetCode
 
-        pOLEDBConnectSQLServer = eRetCode.failed
-
         Dim csb As New System.Data.Common.DbConnectionStringBuilder()
         csb("Provider") = "SQLOLEDB"
         csb("Data Source") = strHost
@@ -27,15 +25,7 @@ Module basOLESQLServer
         csb("User ID") = strUser
         csb("Password") = strPassword
 
-        Dim objConn As OleDbConnection = New OleDbConnection(csb.ConnectionString)
-
-        Try
-            objConn.Open()
-            rConn = objConn
-            pOLEDBConnectSQLServer = eRetCode.ok
-        Catch ex As Exception
-            objConn.Dispose()
-        End Try
+        Return pOLEDBOpen(csb.ConnectionString, rConn)
 
     End Function
 

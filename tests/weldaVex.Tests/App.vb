@@ -100,6 +100,15 @@ Friend Module App
         Loop
     End Function
 
+    ''' <summary>Stores folder 1's default status definitions, as the program does, with these colour columns set.</summary>
+    Public Sub StatusColours(assignments As String)
+        Dim div As New basFileCheck.pinfStatusDiv
+        basFileCheck.pSetDivDefault(div)
+        div.strFolderId = "1"
+        basFileCheck.pMDBInsertM_DIV(div)
+        Query("update M_DIV set " & assignments)
+    End Sub
+
     ''' <summary>Makes a file with the given text under the work folder, and its folders.</summary>
     Public Function MakeFile(relative As String, Optional text As String = "x") As String
         Dim full = Path.Combine(WorkFolder, relative)

@@ -105,11 +105,7 @@ Public Class DialogTests
     Public Sub FolderStatusIsSavedWithItsTimes()
         Ui.Run(Sub()
                    Dim main = App.Scanned("a.txt", "sub1\b.txt")
-                   Dim div As New basFileCheck.pinfStatusDiv
-                   basFileCheck.pSetDivDefault(div)
-                   div.strFolderId = main.txtFolderID.Text
-                   basFileCheck.pMDBInsertM_DIV(div)
-                   App.Query("update M_DIV set DIV01_COLOR = '16777215', DIV05_COLOR = '255'")
+                   App.StatusColours("DIV01_COLOR = '16777215', DIV05_COLOR = '255'")
                    Dim frm = FolderView(main)
                    ' The first row is current on opening: its status is saved without a click.
                    frm.cmbStatus.SelectedIndex = 1

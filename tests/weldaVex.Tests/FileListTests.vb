@@ -372,7 +372,7 @@ Public Class FileListTests
                    Dim main = App.Scanned("a.txt", "b.txt", "c.txt")
                    SetRow("a.txt", "状態 = '01', 状態番号 = 1")
                    SetRow("b.txt", "状態 = '02', 状態番号 = 2")
-                   App.Query("insert into M_DIV (folder_id, div01_flg, div02_flg, div03_flg, div04_flg, div05_flg, div06_flg, div07_flg, DIV01_COLOR, DIV02_COLOR) values (1, 0, 0, 0, 0, 0, 0, 0, '255', '65280')")
+                   App.StatusColours("DIV01_COLOR = '255', DIV02_COLOR = '65280'")
                    OpenList(main, Sub(frm)
                                       Search(frm)
                                       Dim colours = {"a.txt", "b.txt", "c.txt"}.Select(Function(n) frm.objGrid.Item(5, Array.IndexOf(Listed(frm), n)).Style.BackColor).ToArray()
