@@ -712,6 +712,10 @@ ExitProg:
             strMsg = strMsg & vbNewLine & " " & ex.Message
             strMsg = strMsg & vbNewLine & "のエラーがありました."
             MessageBox.Show(strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            If mRd IsNot Nothing AndAlso Not mRd.IsClosed Then
+                mRd.Close()
+            End If
         End Try
     End Function
     Public Sub pGetStatusNotoBacFontColor(intStatusNo As Integer, _
@@ -852,7 +856,10 @@ ExitProg:
             Else
             End If
 
-
+        Finally
+            If mRd IsNot Nothing AndAlso Not mRd.IsClosed Then
+                mRd.Close()
+            End If
         End Try
 
 
@@ -1482,7 +1489,7 @@ gpMDBGetSettingFolderTemplateNextInfo:
                 strSql = "Select "
                 strSql = strSql & " t.* "
                 strSql = strSql & " FROM  T_FILEINFO as t"
-                strSql = strSql & " WHERE t.file_name_find     = '" & mSqlText(infF.Name.ToLower) & "' "
+                strSql = strSql & " WHERE t.file_name_find     = '" & StrConv(pIn2String(infF.Name, False, "", False).ToLower.Trim, VbStrConv.Narrow).Replace("'", "’") & "' "
                 strSql = strSql & " AND   t.file_fullname_find = '" & strWk_fullname_find & "' "
                 strSql = strSql & " AND   t.folder_id          =  " & strFolderId
                 objCmd.CommandText = strSql
@@ -1562,12 +1569,14 @@ gpMDBGetSettingFolderTemplateNextInfo:
                 infDSOP.strAuthor = ""
                 infDSOP.strCompany = ""
 
-                infDSOPBk.strTitle = ""
-                infDSOPBk.strSubject = ""
-                infDSOPBk.strCategory = ""
-                infDSOPBk.strComments = ""
-                infDSOPBk.strAuthor = ""
-                infDSOPBk.strCompany = ""
+                If bolDSOFile = False Then
+                    infDSOPBk.strTitle = ""
+                    infDSOPBk.strSubject = ""
+                    infDSOPBk.strCategory = ""
+                    infDSOPBk.strComments = ""
+                    infDSOPBk.strAuthor = ""
+                    infDSOPBk.strCompany = ""
+                End If
 
                 strBk = "01.DSOfile"
 
