@@ -40,7 +40,8 @@ Module basFileCheckDB
     '*   なし
     '*
     '* [戻値]
-    '*   basComm.eRetCode.failed
+    '*   成功 :basComm.eRetCode.success
+    '*   失敗 :basComm.eRetCode.failed
     '*
     '********************************************************************************
     Public Function pChkTableField() As basComm.eRetCode
@@ -90,6 +91,7 @@ Module basFileCheckDB
                     '失敗
                     strMessage = "指定のファイルが存在していません."
                     strMessage = strMessage & ControlChars.CrLf & "管理者に連絡してください."
+                    MessageBox.Show(strMessage, "確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Else
                     bolFind = True
                 End If
@@ -188,6 +190,8 @@ Module basFileCheckDB
         End Try
 
         objDBADO = Nothing
+
+        pChkTableField = basComm.eRetCode.success
 
     End Function
 
