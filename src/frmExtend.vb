@@ -159,8 +159,9 @@ Public Class frmExtend
             CmdSave.Visible = True
             Exit Sub
         End If
-        ' The pieces are compared as split, with no trimming. List entries are trimmed and
-        ' lowercased below so they match text built the same way.
+        ' The pieces are lowercased when compared but not trimmed, as the scan keeps a space
+        ' after a comma in the extension. List entries are trimmed and lowercased below so they
+        ' match text built the same way.
         aryReadExtend = Me.txtFileExclusionExtend.Text.Split(",")
 
         For i = 0 To Me.lstInvalid.Items.Count - 1
@@ -169,7 +170,7 @@ Public Class frmExtend
 
             'すでに追加されているかの判断
             For cnt = 0 To aryReadExtend.Count - 1
-                If aryReadExtend(cnt) = strBuff Then
+                If aryReadExtend(cnt).ToLower = strBuff Then
                     bolChk = True
                     Exit For
                 End If
