@@ -200,8 +200,8 @@ ExitSub:
             Call pEnabledCommandBoutton(Me, False, False, True)
             Call pShowMessageLabel(Me, lblMessage, True, "接続中です...", 3)
 
-            ' Any error from closing or reconnecting is ignored. The folder list is reloaded
-            ' anyway, using whatever connection is now open.
+            ' If closing or reconnecting fails, the error is shown and the folder list is not
+            ' reloaded.
             Try
                 'DBをクローズ
                 pDBConn.Close()
@@ -217,9 +217,14 @@ ExitSub:
                     Me.Text = mstrAppTitle & " 【Connect SQL Server】"
                 End If
             Catch ex As Exception
-
+                strErrMessage = ex.Message
+                pRetVal = eRetCode.failed
             End Try
-            MDBGetFolderList()
+            If pRetVal = eRetCode.failed Then
+                MessageBox.Show(Me, "接続に失敗しました." & vbCrLf & strErrMessage, "確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Else
+                MDBGetFolderList()
+            End If
 
         End If
 
@@ -848,7 +853,11 @@ ExitSub:
                     ' Removes the first list item with the same text as the selected one.
                     LstFolder.Items.Remove(LstFolder.SelectedItem.ToString)
                 End If
+                mbolEvents = True
                 ChkInvalidEdit.Checked = False
+                mbolEvents = False
+                ChkInvalidEdit.BackColor = Me.BackColor
+                ChkInvalidEdit.ForeColor = Me.ForeColor
             End If
         End If
         Application.DoEvents()
@@ -914,7 +923,8 @@ ExitSub:
         If e.Index = -1 Then Exit Sub
         Try
             'ListBoxのフォントブラシを決定する
-            Dim fntBrush As Brush = New SolidBrush(LstFolder.ForeColor)
+            Using fntBase As New SolidBrush(LstFolder.ForeColor)
+            Dim fntBrush As Brush = fntBase
 
             '変わったフォルダーは色を変える
             '変更(liveChange)を変える
@@ -935,6 +945,7 @@ ExitSub:
 
             '配置後反転
             e.DrawFocusRectangle()
+            End Using
 
         Catch ex As Exception
 
