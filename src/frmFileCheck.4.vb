@@ -92,9 +92,14 @@ Partial Public Class frmFileCheck
                     Try
                         File.Delete(strBufSave)
                     Catch ex As Exception
+                        strMsgBoxMsg = "GetSaveFolderExtension.Save.で処理エラーがありました."
+                        strMsgBoxMsg &= vbCrLf & " " & ex.Message
+                        strMsgBoxMsg &= vbCrLf & "のエラーがありました."
+                        MessageBox.Show(strMsgBoxMsg, "確認",
+                                MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     End Try
-                    ' If the old file could not be deleted the save stops silently, and nothing is
-                    ' written.
+                    ' If the old file could not be deleted the save stops after the message, and
+                    ' nothing is written.
                     If File.Exists(strBufSave) Then Exit Sub
                 End If
                 Dim sw As New StreamWriter(strBufSave, False, System.Text.Encoding.GetEncoding("Shift-JIS"))
@@ -414,6 +419,7 @@ Partial Public Class frmFileCheck
             MessageBox.Show(Me, strMsgBoxMsg, "確認",
                     MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            If objRead IsNot Nothing AndAlso Not objRead.IsClosed Then objRead.Close()
             objComm.Dispose()
         End Try
     End Function
@@ -492,11 +498,11 @@ Partial Public Class frmFileCheck
                     ' 既存フォルダの更新
                     '------------------------------------------------------------------------------------------
                     strSql = " UpDate M_FOLDER Set "
-                    strSql &= " folder_name = '" & aryItem(0).Trim.Replace("'", "''") & "' "
+                    strSql &= " folder_name = '" & aryItem(1).Trim.Replace("'", "''") & "' "
                     strSql &= " ,up_date        =  " & pCDATE & Now.ToString(basComm.pFORMAT_DATE_YMDTIME) & pCDATE
                     strSql &= " ,up_computer    = '" & basFileCheck.pCompuerName.Replace("'", "''") & "' "
                     strSql &= " ,up_loginuser   = '" & basFileCheck.pCompuerLogInUserName.Replace("'", "''") & "' "
-                    strSql &= " Where folder_id ='" & aryItem(1).Trim.Replace("'", "''") & "' "
+                    strSql &= " Where folder_id = " & CLng(aryItem(2).Trim).ToString
                 End If
                 ' No statement is run for an existing row when bolAddNewOnly is True.
                 If strSql.Length = 0 Then
