@@ -313,6 +313,8 @@ Partial Public Class frmFileCheck
             MsgText &= vbCrLf & "のエラーがありました."
             MessageBox.Show(Me, MsgText, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Function
+        Finally
+            If RsSet IsNot Nothing AndAlso Not RsSet.IsClosed Then RsSet.Close()
         End Try
 
     End Function
@@ -382,7 +384,7 @@ Partial Public Class frmFileCheck
             strSQL &= " ,COUNT(t.file_name_find) as 件数"
             strSQL &= " From T_FILEINFO as t"
             strSQL &= "    INNER JOIN ("
-            strSQL &= "        SELECT folder_id,file_name_find"
+            strSQL &= "        SELECT DISTINCT folder_id,file_name_find"
             strSQL &= "        FROM T_FILEINFO "
             strSQL &= "        WHERE folder_id  = " & strFolderId
             strSQL &= "        AND   up_date   >= " & pCDATE & datSt.ToString(pFORMAT_DATE_YMDTIME) & pCDATE
@@ -676,11 +678,13 @@ Partial Public Class frmFileCheck
                     '該当するレコードがありません
                 Else
                     Do While RsSet.Read
-                        lngCount = lngCount + pIn2Number(RsSet.Item("件数"))
+                        objProgressBar.Value += 1
                     Loop
                 End If
+                RsSet.Close()
             End If
 
+            MDBFolderSerchExcelFullText = eRetCode.ok
 
         Catch ex As Exception
             ' Errors are not shown here and the result stays failed.
