@@ -265,7 +265,7 @@ Partial Public Class frmFileCheck
         objProgressBar.Visible = False
         objProgressBar.Value = 0
 
-        Return eRetCode.failed
+        Return eRetCode.ok
     End Function
     ''' <summary>
     ''' フォルダごとの除外フォルダ

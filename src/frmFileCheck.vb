@@ -245,11 +245,12 @@ Partial Public Class frmFileCheck
 
                     ' 使用しない
                 End If
+
+                Call pEnabledCommandBoutton(Me, True, False, True)
             End If
 
         End If
 
-        Call pEnabledCommandBoutton(Me, True, False, True)
         Call pShowMessageLabel(Me, lblMessage, False, "準備中です...", 3)
 
         mbolEvents = False
@@ -362,7 +363,7 @@ Partial Public Class frmFileCheck
                     strFilter = "・" & txtFileExtend.Text.Trim
                 End If
                 If txtFileExclusionExtend.Text.Trim.Length > 0 Then
-                    strFilter = "・" & txtFileExclusionExtend.Text.Trim
+                    pAddString("・" & txtFileExclusionExtend.Text.Trim, strFilter, False, True)
                 End If
 
                 If ChkSubFolder.Checked Then pAddString("・サブフォルダーを検索", strFilter, False, True)
@@ -389,6 +390,7 @@ Partial Public Class frmFileCheck
 
                 ' Disabled Bautton.
                 pEnabledCommandBoutton(Me, False, False, True)
+                mbolStop = False
                 CmdStop.Visible = True
                 CmdStop.Enabled = True
                 panBody.Enabled = False
@@ -439,7 +441,7 @@ Partial Public Class frmFileCheck
         End If
 
         ' Cleanup runs on every path that gets past the confirmations. The stop flag is cleared
-        ' only after the run, not before it.
+        ' both before and after the run.
         panBody.Enabled = True
         mbolStop = False
         CmdStop.Visible = False
@@ -488,13 +490,13 @@ Partial Public Class frmFileCheck
                 Call Application.DoEvents()
 
                 mbolEvents = True
-                ' Unlike the search, this clears the stop flag before the run, so an earlier stop
+                ' Like the search, this clears the stop flag before the run, so an earlier stop
                 ' click does not end the export at once.
                 mbolStop = False
 
                 ' CSVファイルを作成します.
                 pRetVal = MDBFolderFileListCSV(txtFolderID.Text)
-                If pRetVal = eRetCode.failed Then
+                If pRetVal <> eRetCode.failed Then
                     strMessage = "調査が終了しました."
                     MessageBox.Show(Me, strMessage, "確認", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If

@@ -97,7 +97,7 @@ Public Class ScanTests
                    frm.CmdSerch.PerformClick()
                    frm.CmdFileListCSV.PerformClick()
                    Dim busy = "他で処理中です." & vbCrLf & " ユーザー:tanaka" & vbCrLf & " コンピュータ名:pc-02" & vbCrLf & " 開始日:01/05 09:30:00"
-                   Assert.Equal({"フォルダを調査します.", busy, "フォルダを調査し、CSVファイルを作成します.", busy, "調査が終了しました."}, Ui.Messages)
+                   Assert.Equal({"フォルダを調査します.", busy, "フォルダを調査し、CSVファイルを作成します.", busy}, Ui.Messages)
                    Assert.Equal(0L, App.Query("select count(*) from T_FILEINFO")(0)(0))
                    Assert.Equal(1L, App.Query("select STATUS_NO from INI_STATUS")(0)(0))
                End Sub)
