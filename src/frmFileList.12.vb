@@ -234,6 +234,7 @@ Partial Public Class frmFileList
                                 End If
                             End If
                         End If
+                        bolColor = False
                         lngDiv = CInt(pIn2Number(objRecord("状態番号")))
                         objGrid.Item(COL_確認状態番号, lngCurRowNo).Value = lngDiv '状態番号
                         If pinfStatusDiv.bolReadData = True Then
@@ -565,6 +566,9 @@ Partial Public Class frmFileList
             Call MessageBox.Show(Me, strErrMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
         Finally
+            If objRecordComment IsNot Nothing AndAlso Not objRecordComment.IsClosed Then objRecordComment.Close()
+            If objRecord IsNot Nothing AndAlso Not objRecord.IsClosed Then objRecord.Close()
+            objCmdComment.Dispose()
             objCmd.Dispose()
         End Try
 
