@@ -148,6 +148,9 @@ Partial Public Class frmFileList
             strMsg = strMsg & vbCrLf & "のエラーがありました."
             MessageBox.Show(Me, strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
+        Finally
+            cmd.Dispose()
+
         End Try
         ' Unlike the reference-file update, this always leaves the flag False, whatever it was
         ' before the call.
@@ -226,6 +229,9 @@ Partial Public Class frmFileList
             strMsg = strMsg & vbCrLf & " " & ex.Message
             strMsg = strMsg & vbCrLf & "のエラーがありました."
             MessageBox.Show(Me, strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+
+        Finally
+            cmd.Dispose()
 
         End Try
         ' Always leaves the flag False, whatever it was before the call.
@@ -914,15 +920,15 @@ EndProc:
 
 
         '
-        If minfDiv.strDiv01.Length = 0 Then Me.ChkStatus01.Visible = False
-        ' Check boxes are only hidden here, never shown again. This test does not trim, so a name
+        If minfDiv.strDiv01.Length = 0 Then Me.ChkStatus01.Visible = False Else Me.ChkStatus01.Visible = True
+        ' Check boxes are hidden for an empty name and shown otherwise. This test does not trim, so a name
         ' of only spaces keeps its check box visible.
-        If minfDiv.strDiv02.Length = 0 Then Me.ChkStatus02.Visible = False
-        If minfDiv.strDiv03.Length = 0 Then Me.ChkStatus03.Visible = False
-        If minfDiv.strDiv04.Length = 0 Then Me.ChkStatus04.Visible = False
-        If minfDiv.strDiv05.Length = 0 Then Me.ChkStatus05.Visible = False
-        If minfDiv.strDiv06.Length = 0 Then Me.ChkStatus06.Visible = False
-        If minfDiv.strDiv07.Length = 0 Then Me.ChkStatus07.Visible = False
+        If minfDiv.strDiv02.Length = 0 Then Me.ChkStatus02.Visible = False Else Me.ChkStatus02.Visible = True
+        If minfDiv.strDiv03.Length = 0 Then Me.ChkStatus03.Visible = False Else Me.ChkStatus03.Visible = True
+        If minfDiv.strDiv04.Length = 0 Then Me.ChkStatus04.Visible = False Else Me.ChkStatus04.Visible = True
+        If minfDiv.strDiv05.Length = 0 Then Me.ChkStatus05.Visible = False Else Me.ChkStatus05.Visible = True
+        If minfDiv.strDiv06.Length = 0 Then Me.ChkStatus06.Visible = False Else Me.ChkStatus06.Visible = True
+        If minfDiv.strDiv07.Length = 0 Then Me.ChkStatus07.Visible = False Else Me.ChkStatus07.Visible = True
         '
 
         If objMenuSelect01.Text.Trim.Length = 0 Then
