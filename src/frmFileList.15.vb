@@ -323,20 +323,19 @@ Partial Public Class frmFileList
         ' bolOpen is set only after Excel starts, so Quit and release run on both success and
         ' error, and never on a null application.
         If bolOpen Then
-          xls.DisplayAlerts = True
+          xls.DisplayAlerts = False
           xls.ScreenUpdating = True
           xls.Visible = False
 
           'ExcelのApplicationオブジェクトを解放
           xls.Quit()
 
-          xls = Nothing
-
           Try
             '解放処理.
             Call pReleaseComObject(sheet)
             Call pReleaseComObject(book)
             Call pReleaseComObject(xls)
+            xls = Nothing
           Catch Ex As Exception
             strErrInfo = "PutExcel.でエラーがありました."
             strErrInfo = strErrInfo & vbCrLf & " " & Ex.Message
