@@ -27,17 +27,23 @@ Partial Public Class frmFileList
         Dim objWorkBook As Microsoft.Office.Interop.Excel.Workbook = Nothing
         Dim objSheet As Microsoft.Office.Interop.Excel.Worksheet = Nothing
         Dim objItem As Microsoft.Office.Interop.Excel.Worksheet = Nothing
+        Dim objWorkBooks As Microsoft.Office.Interop.Excel.Workbooks = Nothing
+        Dim objSheets As Microsoft.Office.Interop.Excel.Sheets = Nothing
         Dim bolItemFound As Boolean = False
 
         Try
             objExcelApp = New Microsoft.Office.Interop.Excel.Application
             bolExcelCreated = True
-            objWorkBook = objExcelApp.Workbooks.Open(strFileFull)
-            For Each objItem In objWorkBook.Sheets
+            objWorkBooks = objExcelApp.Workbooks
+            objWorkBook = objWorkBooks.Open(strFileFull)
+            objSheets = objWorkBook.Sheets
+            For Each objItem In objSheets
                 If objItem.Name = strSheet Then
                     objSheet = objItem
                     bolItemFound = True
                     Exit For
+                Else
+                    pReleaseComObject(objItem)
                 End If
             Next
             If bolItemFound = True Then
@@ -109,7 +115,9 @@ Partial Public Class frmFileList
             ' application that owns them.
             objExcelApp.Quit()
             pReleaseComObject(objSheet)
+            pReleaseComObject(objSheets)
             pReleaseComObject(objWorkBook)
+            pReleaseComObject(objWorkBooks)
             pReleaseComObject(objExcelApp)
         Catch ex As Exception
             strMessage = "PutExcelRefDoc." +

@@ -57,7 +57,7 @@ Namespace Global.Microsoft.Office.Interop.Excel
     Public Class Workbook
         Friend ReadOnly mApp As Application
         Private ReadOnly mBook As XLWorkbook
-        Public ReadOnly Sheets As New List(Of Worksheet)
+        Public ReadOnly Sheets As New Sheets
         Public Saved As Boolean = True
 
         Friend Sub New(app As Application, book As XLWorkbook)
@@ -89,6 +89,10 @@ Namespace Global.Microsoft.Office.Interop.Excel
                 mApp.Selection = Nothing
             End If
         End Sub
+    End Class
+
+    Public Class Sheets
+        Inherits List(Of Worksheet)
     End Class
 
     Public Class Worksheet
