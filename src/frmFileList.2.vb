@@ -39,7 +39,7 @@ Partial Public Class frmFileList
 
 	Private minfDiv As pinfStatusDiv = New pinfStatusDiv
 
-	Private objTextComment As TextBox = TxtFileComment01
+	Private objTextComment As TextBox
 
 	Private mlstNode As New ArrayList
 	Private mstrExtens As New List(Of String)
@@ -52,6 +52,7 @@ Partial Public Class frmFileList
 	''' </summary>
 	Public Sub New()
 		InitializeComponent()
+		objTextComment = TxtFileComment01
 	End Sub
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
