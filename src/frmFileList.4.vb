@@ -400,10 +400,10 @@ Partial Public Class frmFileList
 
         Dim ANS As MsgBoxResult = MsgBoxResult.No
         Dim MSG As String = "ファイル属性を更新します."
-        ' The row and FILE_ID are read from the current cell before any checks. Column 1 holds
+        ' The row and FILE_ID are read from the current cell once the checks pass. Column 1 holds
         ' FILE_ID.
-        Dim RowIdx As Integer = Me.objGrid.CurrentCell.RowIndex
-        Dim FileID As String = Me.objGrid.Item(1, objGrid.CurrentCell.RowIndex).Value.ToString
+        Dim RowIdx As Integer = -1
+        Dim FileID As String = ""
 
         If basComm.pIn2Number(Me.TxtNum.Text) = 0 Then
             MSG = "ファイル一覧がありません."
@@ -417,6 +417,8 @@ Partial Public Class frmFileList
             Call MessageBox.Show(Me, MSG, "確認",
                                     MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
+            RowIdx = Me.objGrid.CurrentCell.RowIndex
+            FileID = Me.objGrid.Item(1, objGrid.CurrentCell.RowIndex).Value.ToString
 
             If Me.ChkAllDispFiles.Checked Then
                 MSG = "表示されている全てのファイル属性を更新します."
