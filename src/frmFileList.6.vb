@@ -10,11 +10,11 @@ Partial Public Class frmFileList
     Private Sub objGrid_DoubleClick(sender As Object, e As System.EventArgs) Handles objGrid.DoubleClick
         '***2023/05/15　Grid_DoubleClick.
         Try
-            ' Exit Try rather than Exit Sub, so the flag resets after End Try still run when the
-            ' handler bails out early.
-            If mbolGridEventsOn Then Exit Try
-            If mbolGridEventsRowEnter Then Exit Try
-            If mbolGridEventsDoubleClick Then Exit Try
+            ' Exit Sub while another handler holds a guard flag, so that handler's flags are left
+            ' as they are.
+            If mbolGridEventsOn Then Exit Sub
+            If mbolGridEventsRowEnter Then Exit Sub
+            If mbolGridEventsDoubleClick Then Exit Sub
             If objGrid.Rows.Count = 0 Then Exit Try
             '******2022/04/19 add start
             If pbolDebugMode Then
@@ -110,8 +110,8 @@ Partial Public Class frmFileList
             strMsg = strMsg & vbCrLf & "のエラーがありました."
             MessageBox.Show(Me, strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
-        ' Reached on every path, including the early Exit Try guards and the Catch, so both flags
-        ' are always cleared once this handler finishes.
+        ' Reached on every path except the guard-flag exits, including the empty-grid Exit Try and
+        ' the Catch, so both flags are cleared once this handler finishes.
         mbolGridEventsOn = False
         mbolGridEventsDoubleClick = False
     End Sub
@@ -251,8 +251,9 @@ Partial Public Class frmFileList
     End Sub
     Private Sub LstFolder_DrawItem(sender As Object, e As DrawItemEventArgs) Handles lstFolder.DrawItem
         If e.Index = -1 Then Exit Sub
+        Dim objForeBrush As Brush = New SolidBrush(lstFolder.ForeColor)
         Try
-            Dim objComboBoxBrush As Brush = New SolidBrush(lstFolder.ForeColor)
+            Dim objComboBoxBrush As Brush = objForeBrush
             Dim strFolder As String = CStr(lstFolder.Items(e.Index))
             'バックグラウンドを描画します。
             e.DrawBackground()
@@ -279,6 +280,8 @@ Partial Public Class frmFileList
             'フォーカス枠を描画します。
             e.DrawFocusRectangle()
         Catch ex As Exception
+        Finally
+            objForeBrush.Dispose()
         End Try
     End Sub
     Private Sub objTree_DoubleClick(sender As Object, e As EventArgs) Handles objTreeA.DoubleClick
@@ -492,10 +495,10 @@ Partial Public Class frmFileList
         End If
     End Sub
     Private Sub objMenuFileProperties_Click(sender As Object, e As EventArgs) Handles objMenuFileProperties.Click
-        Dim strFileFull As String = pIn2String(objGrid.Item(COL_FILEFULL, objGrid.CurrentCell.RowIndex).Value, False, "", False)
         If pIn2Number(TxtNum.Text) = 0 Then
             Exit Sub
         End If
+        Dim strFileFull As String = pIn2String(objGrid.Item(COL_FILEFULL, objGrid.CurrentCell.RowIndex).Value, False, "", False)
         ' The properties dialog opens only when pChk_File reports the file as usable.
         pRetVal = pChk_File(strFileFull)
         If pRetVal = eRetCode.failed Then
