@@ -173,7 +173,9 @@ GoTo100:
         pRetVal = pChk_File(rFileToFull)
         If pRetVal = eRetCode.failed Then
             strMsg = "複写に失敗しました."
-            GoTo ExitTry
+            MessageBox.Show(Me, strMsg, "確認",
+                                MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return bolRetC
         End If
         bolRetC = eRetCode.ok
 
@@ -185,7 +187,7 @@ GoTo100:
             End If
         End If
 
-' This runs on every path. When the row has no stored reference path, rFileToFull is written to
+' This runs on every path except a failed copy. When the row has no stored reference path, rFileToFull is written to
 ' it: empty if an early check failed, or the existing file's path if the target was already there.
 ExitTry:
         Try
@@ -205,8 +207,10 @@ ExitTry:
     ''' <remarks></remarks>
     Private Sub SetcmdWhereExtendBackColor()
         Dim bolChk As Boolean = False
-        ' ChkCheck00 is not tested here, so checking it alone leaves the button uncolored.
+        ' ChkCheck00 is tested too, so checking it alone colors the button.
         If chkCompany.Checked Then
+            bolChk = True
+        ElseIf ChkCheck00.Checked Then
             bolChk = True
         ElseIf chkExtend.Checked Then
             bolChk = True
@@ -260,7 +264,7 @@ ExitTry:
                     If objCtl.GetType().Name.ToLower = "checkbox" Then
                         chk = CType(objCtl, CheckBox)
                         If chk.Checked = False Then
-                            chk.BackColor = objCtl.BackColor
+                            chk.BackColor = objCon.BackColor
                         Else
                             chk.BackColor = Color.LightGreen
                         End If
@@ -580,8 +584,8 @@ ExitTry:
             strRefFileToNameWithID = strFileID & "_" & strRefFileNameOnly       '参照ファイル名 With ID
             strRefFileToFull = pAdd_PathFileNet(strCalcFileFolder, strRefFileToNameWithID)
 
-            ' The target name is built before the checks, so the database step below gets it even
-            ' when the template is missing or the copy fails.
+            ' The target name is built before the checks. A missing template or a failed copy
+            ' skips the database step below.
             pRetVal = pChk_File(strTemplFileFullOrg)
             If pRetVal = eRetCode.failed Then
                 strMsg = "テンプレートファイルが存在しません."
@@ -589,7 +593,7 @@ ExitTry:
                 strMsg = strMsg & vbNewLine & " " & strRefFileNameOnly
                 MessageBox.Show(Me, strMsg, "確認",
                     MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Exit Try
+                GoTo ExitTry
             End If
             ' An existing reference file is opened as it is and is never recopied from the
             ' template.
@@ -610,7 +614,7 @@ ExitTry:
                 strMsg = strMsg & vbNewLine & " " & strRefFileToNameWithID
                 MessageBox.Show(Me, strMsg, "確認",
                     MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Exit Try
+                GoTo ExitTry
             End If
 
             If bolCellCheckFind = False Then
@@ -632,7 +636,7 @@ ExitTry:
         Try
             Dim strBuf As String = ""
             Dim bolTehuhu As Boolean = False
-            ' This block runs after every outcome above. It writes the path only when the stored
+            ' This block runs after every outcome above except a missing template or a failed copy. It writes the path only when the stored
             ' one is empty or differs, ignoring case.
             strBuf = pIn2String(objGrid(COL_REF_FILE_FULL, intRowNo).Value, False, "", False)  '関連ファイル.FullPath
             If strBuf.Length = 0 Then
