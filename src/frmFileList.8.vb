@@ -279,6 +279,7 @@ Partial Public Class frmFileList
         strFile = basFile.pAdd_PathFile(strPath, "WhereComment.txt")
         If bolGetSave = basComm.eGetSave.eGet Then  'GET
             Me.cmbWhereComment1.Items.Clear()
+            Me.cmbWhereComment2.Items.Clear()
 
             If Not File.Exists(strFile) Then
                 Exit Sub
@@ -538,8 +539,9 @@ Partial Public Class frmFileList
                     End If
                     If strBuff Is Nothing Then Exit Do
                 Loop
-                objReadFile.Close()
             Catch Ex As Exception
+            Finally
+                objReadFile.Close()
             End Try
             SetCheckBox(Me.cmbStatus.Text.ToLower)
         Else  'SAVE
