@@ -543,6 +543,7 @@ EndProc:
 
         ' The flag makes a call that arrives while a rebuild is running return at once.
         gr = CreateGraphics()
+        gr.Dispose()
 
         'イベント発生中の場合、処理中断
         If mbolGridEventsIni = True Then Exit Sub
@@ -647,7 +648,7 @@ EndProc:
                     objGrid.Columns(col.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
                 Case COL_FILE_TYPE_NO    ' 5
-                    objGrid.Visible = pbolDebugMode
+                    objGrid.Columns(col.Index).Visible = pbolDebugMode
                     sngColSize = 50
                     ' 中央揃え
                     objGrid.Columns(col.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -796,6 +797,7 @@ EnableProc:
             MessageBox.Show(Me, pMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
+            If drLocal IsNot Nothing Then drLocal.Close()
             cmdLocal.Dispose()
 
         End Try
