@@ -142,6 +142,9 @@ Public Class frmFolderView
             Else
                 '保存ボタンを非表示
                 CmdSave.Visible = False
+                For Each objRow As DataGridViewRow In objGrid.Rows
+                    If pIn2String(objRow.Cells(COL_変更).Value, False, "", False).Length > 0 Then CmdSave.Visible = True
+                Next
             End If
         End If
         mbolEvents = False
@@ -381,7 +384,7 @@ loope1:
         Dim sngColwidth As Single = 0
         Dim g As Graphics = Me.CreateGraphics()
         '２重処理防止
-        If mbolGridEventsIni = True Then Return
+        If mbolGridEventsIni = True Then g.Dispose() : Return
         mbolGridEventsIni = True
         Call pDoevents()
         objGrid.Rows.Clear()
@@ -462,6 +465,7 @@ loope1:
         ' when scrolling.
         objGrid.Columns(COL_FOLDER_NAME_VIEW).Frozen = True
         Call pDoevents()
+        g.Dispose()
         '２重処理防止
         mbolGridEventsIni = False
     End Sub
@@ -515,7 +519,7 @@ loope1:
                 strFolder = Replace(strFolder, strSerachFolderName, "")
                 If strFolder.Length = 0 Then Continue Do
                 'フォルダ階層の取得
-                strFolder1 = strFolder1.Replace(strSerachFolderName, "")
+                strFolder1 = strFolder.Replace(strSerachFolderName, "")
                 intCntF = strFolder1.Length - strFolder1.Replace("\", "").Length
                 '5階層までの制限
                 If intCntF > 5 Then Continue Do
@@ -904,7 +908,11 @@ loope1:
             If arrySelect(3).Length > 0 Then ft01 = System.Drawing.ColorTranslator.FromWin32(pIn2Number(pIn2Number(arrySelect(3))))
             objGrid(COL_確認状態, intRowNo).Style.BackColor = bk01
             objGrid(COL_確認状態, intRowNo).Style.ForeColor = ft01
-            If bolDate1 = False Then objGrid(COL_開始日時, intRowNo).Value = "" Else objGrid(COL_開始日時, intRowNo).Value = dtmNow.ToString(pFORMAT_DATE_YMDTIME)
+            If bolDate1 = True Then
+                objGrid(COL_開始日時, intRowNo).Value = dtmNow.ToString(pFORMAT_DATE_YMDTIME)
+            ElseIf bolDate2 = False Then
+                objGrid(COL_開始日時, intRowNo).Value = ""
+            End If
             If bolDate2 = False Then objGrid(COL_完了日時, intRowNo).Value = "" Else objGrid(COL_完了日時, intRowNo).Value = dtmNow.ToString(pFORMAT_DATE_YMDTIME)
 
             retValue = eRetCode.ok
