@@ -226,6 +226,7 @@ Public Class frmHistory
         ' GridIni runs from Load and again from MDBGetHistory. The flag stops a nested call while
         ' DoEvents pumps messages.
         If mbolGridEventsOn = True Then
+            grph.Dispose()
             Exit Sub
         End If
         mbolGridEventsOn = True
@@ -304,6 +305,8 @@ Public Class frmHistory
 
         mbolGridEventsOn = False
 
+        grph.Dispose()
+
     End Sub
 
     Private Function MDBGetHistory(strFileId As String) As basComm.eRetCode
@@ -375,6 +378,9 @@ Public Class frmHistory
 
             MessageBox.Show(Me, strErrMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
+        Finally
+            If objDR IsNot Nothing Then objDR.Close()
+            objCmd.Dispose()
         End Try
 
         Return tmpRetVal
