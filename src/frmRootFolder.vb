@@ -64,9 +64,15 @@ Public Class frmRootFolder
 
             ' A dropped file fails this test and gets the message below.
             If (attr And FileAttributes.Directory) = FileAttributes.Directory Then
-                txtFolderRootChange.Text = strTarget(0)
                 intItemCheck = 1
-                lblMessageUpdate.Visible = True
+                If strTarget(0).ToLower = txtFolderRoot.Text.ToLower Then
+                    msg = "変更前と変更後のフォルダ名が同じです."
+                    msg = msg & vbCrLf & "同じフォルダ名は指定できません."
+                    MessageBox.Show(Me, msg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Else
+                    txtFolderRootChange.Text = strTarget(0)
+                    lblMessageUpdate.Visible = True
+                End If
             End If
 
             If intItemCheck = 0 Then
