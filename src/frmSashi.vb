@@ -5,6 +5,7 @@ Public Class frmSashi
 
     Private mbolAutoRun As Boolean = False       ' 自動実行中フラグ
     Private mintAutoChangeCount As Integer = 0   ' 自動差換え件数
+    Private mbolSashiDone As Boolean = False     ' 差換え完了フラグ
 
     Private mFileChangeCount As Integer = 0     ' 総ファイル数
     Private mFolderFileCount As Integer = 0      ' フォルダファイル数
@@ -605,11 +606,12 @@ Public Class frmSashi
                     ' あったら設定する
                     objfrmFileList.pSetFileID()
                     mbolMatchFile = True
+                    mbolSashiDone = False
                     CmdSashi_Click(sender, e)
                     '----------------------------------------------------
                     '   自動処理では差換え数を+n
                     '----------------------------------------------------
-                    If mbolAutoRun Then
+                    If mbolAutoRun AndAlso mbolSashiDone Then
                         ' Counted and logged after CmdSashi_Click returns, for display once the
                         ' run ends.
                         mintAutoChangeCount += 1
@@ -837,7 +839,7 @@ Public Class frmSashi
                 Else
                     strMsg = "自動的には差換しました."
                     ' mintAutoChangeCount counts every file that had exactly one hit and was
-                    ' handed to CmdSashi_Click, as added in CmdFileList_Click.
+                    ' replaced by CmdSashi_Click, as added in CmdFileList_Click.
                     strMsg = strMsg & "  " & mintAutoChangeCount & " 件、処理しました."
                     LstChange.Visible = True
                     cmdLogChange.Visible = True
@@ -1417,6 +1419,7 @@ Public Class frmSashi
                     '-------------------------------------------------------------------------------
                     '   検索画面を閉じる
                     '-------------------------------------------------------------------------------
+                    mbolSashiDone = True
                     Dim bolCloseForm As Boolean = False
                     ' The search form opened by CmdFileList_Click carries this form's lowercased
                     ' name as its Tag. Exit For is required because closing a form changes
