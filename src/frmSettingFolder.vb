@@ -139,6 +139,7 @@ Public Class frmSettingFolder
         'Form チェック
         pRetVal = ChkForm()
         If (pRetVal = eRetCode.failed) Then
+            GoTo ExitSub
         Else
         End If
         'コマンドボタン使用不可
@@ -708,10 +709,10 @@ ExitSub:
             End If
 
             'フォルダー
-            If (strFolderTop.Length = 0) Then
+            If (strFolderTemplate.Length = 0) Then
                 strErrMsg = "テンプレート.フォルダが未設定です."
                 GoTo ExitFunction
-            ElseIf (pChk_Folder(strFolderTop) = eRetCode.failed) Then
+            ElseIf (pChk_Folder(pAdd_PathFileNet(strFolderTop, strFolderTemplate)) = eRetCode.failed) Then
                 strErrMsg = "テンプレート.フォルダが存在しません."
                 GoTo ExitFunction
             End If
@@ -728,6 +729,7 @@ ExitSub:
 ExitFunction:
 
         If (strErrMsg.Length > 0) Then
+            ChkForm = eRetCode.failed
             Me.Activate()
             Me.Focus()
             MessageBox.Show(Me, strErrMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -345,7 +345,7 @@ Public Class DialogTests
                End Sub)
     End Sub
 
-    ''' <summary>frmSettingFolder job: drop checks, only .xlsx templates; 保存 writes M_FOLDER (even with the folder unset) and reopens.</summary>
+    ''' <summary>frmSettingFolder job: drop checks, only .xlsx templates; 保存 writes M_FOLDER only once the folders check, and reopens.</summary>
     <Fact>
     Public Sub TemplateSettingsCheckDropsAndSave()
         Ui.Run(Sub()
@@ -369,7 +369,7 @@ Public Class DialogTests
                    frm.txtSheetNm.Text = "S1"
                    frm.CmdSave.PerformClick()
                    Assert.Equal({"参照文書.保管フォルダが未設定です.", "複数のフォルダは追加できません.", "ファイルは追加できません.", "参照文書保管.フォルダが未設定です."}, Ui.Messages)
-                   Assert.Equal("S1", App.Query("select シート名 from M_FOLDER")(0)(0))
+                   Assert.IsType(Of DBNull)(App.Query("select シート名 from M_FOLDER")(0)(0))
                    Ui.Messages.Clear()
                    App.Drop(frm, "txtFileRefFolder_DragDrop", ref)
                    App.Drop(frm, "txtFileTemplateDefault_DragDrop", Path.Combine(tpl, "check.xlsx"))
