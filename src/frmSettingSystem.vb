@@ -246,6 +246,7 @@ Public Class frmSettingSystem
                     bolSave = True
                 Else
                     bolSave = False
+                    MessageBox.Show(Me, strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
 
             End If
@@ -639,7 +640,9 @@ Public Class frmSettingSystem
             TxtIP.TextChanged,
             TxtDataBase.TextChanged,
             TxtUser.TextChanged,
-            TxtPassword.TextChanged
+            TxtPassword.TextChanged,
+            txtSakura.TextChanged,
+            chkBatOpenSakura.CheckedChanged
 
         ' Changes made while loading are not counted.
         If Me.mbolEvents = True Then Return
