@@ -148,21 +148,21 @@ Public Class frmStatusDiv
                         If pRetVal = eRetCode.failed Then
                         Else
                             '
-                            txtDiv01Prev.Text = txtDiv01.Text.Trim
-                            txtDiv02Prev.Text = txtDiv02.Text.Trim
-                            txtDiv03Prev.Text = txtDiv03.Text.Trim
-                            txtDiv04Prev.Text = txtDiv04.Text.Trim
-                            txtDiv05Prev.Text = txtDiv05.Text.Trim
-                            txtDiv06Prev.Text = txtDiv06.Text.Trim
-                            txtDiv07Prev.Text = txtDiv07.Text.Trim
+                            txtDiv01Prev.Text = rDiv.strDiv01
+                            txtDiv02Prev.Text = rDiv.strDiv02
+                            txtDiv03Prev.Text = rDiv.strDiv03
+                            txtDiv04Prev.Text = rDiv.strDiv04
+                            txtDiv05Prev.Text = rDiv.strDiv05
+                            txtDiv06Prev.Text = rDiv.strDiv06
+                            txtDiv07Prev.Text = rDiv.strDiv07
                             '
-                            txtDiv01flgPrev.Text = pGetCodeNameToCode(cmbDiv01flg.Text, vbTab)
-                            txtDiv02flgPrev.Text = pGetCodeNameToCode(cmbDiv02flg.Text, vbTab)
-                            txtDiv03flgPrev.Text = pGetCodeNameToCode(cmbDiv03flg.Text, vbTab)
-                            txtDiv04flgPrev.Text = pGetCodeNameToCode(cmbDiv04flg.Text, vbTab)
-                            txtDiv05flgPrev.Text = pGetCodeNameToCode(cmbDiv05flg.Text, vbTab)
-                            txtDiv06flgPrev.Text = pGetCodeNameToCode(cmbDiv06flg.Text, vbTab)
-                            txtDiv07flgPrev.Text = pGetCodeNameToCode(cmbDiv07flg.Text, vbTab)
+                            txtDiv01flgPrev.Text = rDiv.intDiv01flg.ToString
+                            txtDiv02flgPrev.Text = rDiv.intDiv02flg.ToString
+                            txtDiv03flgPrev.Text = rDiv.intDiv03flg.ToString
+                            txtDiv04flgPrev.Text = rDiv.intDiv04flg.ToString
+                            txtDiv05flgPrev.Text = rDiv.intDiv05flg.ToString
+                            txtDiv06flgPrev.Text = rDiv.intDiv06flg.ToString
+                            txtDiv07flgPrev.Text = rDiv.intDiv07flg.ToString
                         End If
                     End If
                     '
