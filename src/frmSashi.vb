@@ -1347,10 +1347,10 @@ Public Class frmSashi
                         ' Stored relative to the root, as the scan stores it (fixed: the full path was written).
                         strorg_file_Fullname = basFile.pAdd_PathFileNet(txtFileFolderSashi.Text, TxtFileCurr.Text).Trim.Replace(TxtFolderRoot.Text, "").Replace("/", "\")
                         ' 半角の小文字にする
-                        strFindFile_Fullname = StrConv(strorg_file_Fullname.ToLower().Trim(), VbStrConv.Narrow, 0)
+                        strFindFile_Fullname = StrConv(strorg_file_Fullname.ToLower().Trim(), VbStrConv.Narrow, 0).Replace("'", "’")
 
                         strFindFile_Name = TxtFileCurr.Text.ToLower().Trim
-                        strFindFile_Name = StrConv(strFindFile_Name, VbStrConv.Narrow, 0)
+                        strFindFile_Name = StrConv(strFindFile_Name, VbStrConv.Narrow, 0).Replace("'", "’")
 
                         ' OLE DB binds ? markers by position, not by name. The AddWithValue calls
                         ' must stay in the same order as the markers in the SQL text, including

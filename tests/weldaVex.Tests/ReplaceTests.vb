@@ -90,6 +90,22 @@ Public Class ReplaceTests
                End Sub)
     End Sub
 
+    ''' <summary>Jobs 3 and 4: a new name with an apostrophe is stored as 調査 stores it, so the next 調査 keeps the file's one row.</summary>
+    <Fact>
+    Public Sub ANewNameWithAnApostropheKeepsTheFilesOneRow()
+        Ui.Run(Sub()
+                   Dim main = Scanned("docs/report.xlsx")
+                   File.Copy(Path.Combine(App.WorkFolder, "docs", "report.xlsx"), Path.Combine(main.txtFolderSashi.Text, "Bob's report.xlsx"))
+                   Ui.OnDialog(Of frmSashi)(AddressOf main.CmdFileSashi.PerformClick,
+                                         Sub(s)
+                                             s.LstFile.SelectedIndex = 0
+                                             s.cmdFileList.PerformClick()
+                                         End Sub)
+                   main.CmdSerch.PerformClick()
+                   Assert.Equal("bob’s report.xlsx", App.Query("select file_name_find from T_FILEINFO").Single()(0))
+               End Sub)
+    End Sub
+
     ''' <summary>Job 3: with several hits the user double-clicks the FILE_ID cell; later 検索 prefers the entry already replaced (chkDuplicate, kept on reopening).</summary>
     <Fact>
     Public Sub SeveralHitsAreChosenByTheUserThenTheEntryWithMoreReplacementsIsPreferred()
