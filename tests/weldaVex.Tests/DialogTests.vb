@@ -128,6 +128,11 @@ Public Class DialogTests
                    frm.objGrid.CurrentCell = frm.objGrid(3, 1)
                    Assert.Equal({"\sub1", "5"}, {frm.txtFolderName.Text, frm.cmbStatus.SelectedIndex.ToString()})
                    Assert.Equal(2, Ui.Messages.Count)
+                   ' Completing keeps the start time that 処理中 stamped.
+                   frm.objGrid.CurrentCell = frm.objGrid(3, 0)
+                   frm.cmbStatus.SelectedIndex = 5
+                   frm.CmdSaveStatus.PerformClick()
+                   Assert.NotEqual("", CStr(frm.objGrid(5, 0).Value))
                End Sub)
     End Sub
 
@@ -228,6 +233,12 @@ Public Class DialogTests
     Public Sub FileTypesAreCheckedAddedAndUpdated()
         Ui.Run(Sub()
                    Dim main = App.FirstStart()
+                   ' Without /debug only the type number column is hidden.
+                   Dim plain As New frmFileType With {.pintLeft = main.Left, .pintTop = main.Top}
+                   plain.Show()
+                   Ui.Pump()
+                   Assert.Equal({True, False}, {plain.objGrid.Visible, plain.objGrid.Columns(5).Visible})
+                   plain.Close()
                    basFileCheck.pbolDebugMode = True
                    Try
                        Dim frm As New frmFileType With {.pintLeft = main.Left, .pintTop = main.Top}
@@ -281,6 +292,7 @@ Public Class DialogTests
         Ui.Run(Sub()
                    Dim main = App.Scanned("a.txt", "b.txt")
                    App.Query("update T_FILEINFO set 状態 = '10.依頼中(初回)', 状態番号 = 3 where file_name_org = 'a.txt'")
+                   App.Query("update T_FILEINFO set 状態 = '99.済:対象外', 状態番号 = 7 where file_name_org = 'b.txt'")
                    Dim frm = StatusDiv(main)
                    Assert.Equal({"10.依頼中(初回)", "00:処理中", "01:完了"}, {frm.txtDiv03.Text, frm.cmbDiv03flg.Text, frm.cmbDiv05flg.Text})
                    Dim back = Color.FromArgb(255, 192, 192)
@@ -299,6 +311,10 @@ Public Class DialogTests
                                 App.Query("select div03_name, div07_name, div04_flg, DIV03_COLOR, DIV03_COLOR_FONT, TODAY_COLOR from M_DIV")(0))
                    Assert.Equal({"10.依頼中(一回目)", 3L}, App.Query("select 状態, 状態番号 from T_FILEINFO where file_name_org = 'a.txt'")(0))
                    Assert.True(basFileCheck.pReloadStatusDiv)
+                   ' The cleared slot named again renames the files it cleared.
+                   frm.txtDiv07.Text = "99.済"
+                   frm.CmdSave.PerformClick()
+                   Assert.Equal("99.済", App.Query("select 状態 from T_FILEINFO where file_name_org = 'b.txt'")(0)(0))
                    ' 初期値 puts the default names back (saved only by 保存).
                    frm.cmdDefault.PerformClick()
                    Assert.Equal({"10.依頼中(初回)", "99.済:対象外"}, {frm.txtDiv03.Text, frm.txtDiv07.Text})
@@ -534,6 +550,11 @@ Public Class DialogTests
                    Assert.True(frm.IsDisposed)
                    Assert.Equal("_変更保存フォルダ|_replaced|0|" & sakura & "|1",
                                 String.Join("|", App.Query("select フォルダ変更保存, フォルダ差換え, SQLServer接続フラグ, FILE_SAKURA_EXE, OPEN_BAT_FILE_SAKURA_FLG from INI_SETTING")(0)))
+                   Ui.Messages.Clear()
+                   frm = SettingSystem(main)
+                   frm.chkBatOpenSakura.Checked = False
+                   frm.CmdClose.PerformClick()
+                   Assert.Equal("値が変更されています." & vbCrLf & "閉じてもよいですか.", Ui.Messages.Single())
                End Sub)
     End Sub
 

@@ -196,6 +196,9 @@ Public Class FileListMoreTests
                                       Dim props = Ui.Messages.Last()
                                       Assert.StartsWith("b.txt" & vbCrLf & "場所       : " & Path.Combine(App.WorkFolder, "sub"), props)
                                       Assert.Contains("サイズ     : 1 バイト", props)
+                                      frm.cmbName.Text = "none"
+                                      frm.cmdSerachFile.PerformClick()
+                                      frm.objMenuFileProperties.PerformClick()
                                   End Sub)
                End Sub)
     End Sub

@@ -152,6 +152,9 @@ Public Class MainWindowTests
                    Assert.Equal(0L, Folder("invalid_flg"))
                    frm.ChkInvalidEdit.Checked = True
                    Assert.Equal(1L, Folder("invalid_flg"))
+                   frm.objMenuFolderDel.PerformClick()
+                   Assert.Equal(1L, Folder("invalid_flg"))
+                   Assert.IsType(Of DBNull)(Folder("invalid_flg", "a"))
                End Sub)
     End Sub
 

@@ -145,6 +145,13 @@ Public Class ScanTests
                    File.WriteAllLines(list, {"# Word", "docx"})
                    frm.CmdSerch.PerformClick()
                    Assert.Equal("", App.Query("select DSO_タイトル from T_FILEINFO where file_name_org='book.xlsx'")(0)(0))
+                   ' Read again, unchanged properties are no change.
+                   File.WriteAllLines(list, {"xlsx"})
+                   frm.chkAllSeach.Checked = True
+                   frm.CmdSerch.PerformClick()
+                   Assert.Equal("見積", App.Query("select DSO_タイトル from T_FILEINFO where file_name_org='book.xlsx'")(0)(0))
+                   frm.CmdSerch.PerformClick()
+                   Assert.Contains(" 99.変更はありませんでした.", frm.lstLog.Items.Cast(Of String))
                End Sub)
     End Sub
 

@@ -23,6 +23,7 @@ Public Class StartTests
                    File.Delete(Path.Combine(App.ExeFolder, "fileCheck.mdb"))
                    Dim frm = App.StartMain()
                    Assert.Equal("MDBに接続できませんでした.", frm.lblMessageStatus.Text)
+                   Assert.False(frm.CmdSerch.Enabled)
                    Assert.Single(Ui.Messages)
                    frm.Close()
                End Sub)
