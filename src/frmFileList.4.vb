@@ -269,7 +269,7 @@ Partial Public Class frmFileList
 
     End Sub
 
-    Private Sub frmPhotoView_KeyDown(ByVal sender As Object,
+    Private Sub frmFileList_KeyDown(ByVal sender As Object,
            ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         If e.KeyCode = Keys.Enter Then

@@ -54,7 +54,7 @@ Public Class frmFolderMemo
 	End Sub
 
 
-	Private Sub frmPhotoView_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+	Private Sub frmFolderMemo_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 		If e.KeyCode = Keys.Enter Then
 			Dim bolEnterMove As Boolean = False
 			Dim bolTF As Boolean = True

@@ -157,7 +157,7 @@ Public Class frmSettingSystem
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub frmPhotoView_KeyDown(sender As Object,
+    Private Sub frmSettingSystem_KeyDown(sender As Object,
                                     e As KeyEventArgs) Handles Me.KeyDown
         'Enterキーが押された時はフォーカスを移動する
         If e.KeyCode = Keys.Enter Then
