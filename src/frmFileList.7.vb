@@ -635,19 +635,19 @@ ExitTry:
         End Try
         Try
             Dim strBuf As String = ""
-            Dim bolTehuhu As Boolean = False
+            Dim bolWriteRefFile As Boolean = False
             ' This block runs after every outcome above except a missing template or a failed copy. It writes the path only when the stored
             ' one is empty or differs, ignoring case.
             strBuf = pIn2String(objGrid(COL_REF_FILE_FULL, intRowNo).Value, False, "", False)  '関連ファイル.FullPath
             If strBuf.Length = 0 Then
-                bolTehuhu = True
+                bolWriteRefFile = True
             ElseIf strBuf.ToLower() <> strRefFileToFull.ToLower() Then
-                bolTehuhu = True
+                bolWriteRefFile = True
             Else
-                bolTehuhu = False
+                bolWriteRefFile = False
             End If
 
-            If bolTehuhu = False Then
+            If bolWriteRefFile = False Then
                 Exit Try
             End If
             pRetVal = MDBUpdateTFILEINFO_RefFile(intRowNo, strFileID, strRefFileToFull)
