@@ -719,7 +719,7 @@ continue_do0:
             If mlngSashiRowNo = -1 Then
                 mlngSashiRowNo = 0
             End If
-            ' SetfrmSashiToFileID reads the current cell (fixed: Selected left it on another row).
+            ' SetfrmSashiToFileID reads the current cell, so the row is made current.
             objGrid.CurrentCell = objGrid.Item(6, mlngSashiRowNo)
 
             Call SetfrmSashiToFileID()

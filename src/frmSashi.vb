@@ -1344,7 +1344,7 @@ Public Class frmSashi
                     '       新ファイル名やフルパスの更新をする場合
                     '-------------------------------------------------------------------------------
                     If bolChangeFileName Then
-                        ' Stored relative to the root, as the scan stores it (fixed: the full path was written).
+                        ' Stored relative to the root, as the scan stores it.
                         strorg_file_Fullname = basFile.pAdd_PathFileNet(txtFileFolderSashi.Text, TxtFileCurr.Text).Trim.Replace(TxtFolderRoot.Text, "").Replace("/", "\")
                         ' 半角の小文字にする
                         strFindFile_Fullname = StrConv(strorg_file_Fullname.ToLower().Trim(), VbStrConv.Narrow, 0).Replace("'", "’")
