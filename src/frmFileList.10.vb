@@ -720,7 +720,7 @@ continue_do0:
                 mlngSashiRowNo = 0
             End If
             ' SetfrmSashiToFileID reads the current cell, so the row is made current.
-            objGrid.CurrentCell = objGrid.Item(6, mlngSashiRowNo)
+            objGrid.CurrentCell = objGrid.Item(COL_FILE_NM, mlngSashiRowNo)
 
             Call SetfrmSashiToFileID()
         End If
@@ -744,10 +744,9 @@ continue_do0:
         If blcChk = False Then
         Else
             With frmSash
-                ' Column 1 holds the file ID and column 6 the file name.
-                .TxtFileIDSashi.Text = pIn2String(objGrid.Item(1, lngRow).Value, False, "", False)
+                .TxtFileIDSashi.Text = pIn2String(objGrid.Item(COL_FILE_ID, lngRow).Value, False, "", False)
                 .txtFileFolderSashi.Text = pIn2String(objGrid.Item(COL_FOLDER, lngRow).Value, False, "", False)
-                .txtFileNameSashi.Text = pIn2String(objGrid.Item(6, lngRow).Value, False, "", False)
+                .txtFileNameSashi.Text = pIn2String(objGrid.Item(COL_FILE_NM, lngRow).Value, False, "", False)
                 .TxtSashiCount.Text = pIn2String(objGrid.Item(COL_差換回数, lngRow).Value, False, "", False)
             End With
         End If

@@ -222,7 +222,7 @@ Partial Public Class frmFileList
                 intRow += 1
                 objProgressBar.Value = intRow
 
-                strFileId = pIn2String(objGrid(1, iRow).Value)
+                strFileId = pIn2String(objGrid(COL_FILE_ID, iRow).Value)
                 CommentStatus = pIn2String(objGrid(4, iRow).Value)
                 FileNameRename = pIn2String(objGrid(5, iRow).Value)
                 DFset1 = pIn2Number(objGrid(COL_確認状態番号, iRow).Value)
@@ -745,8 +745,8 @@ Partial Public Class frmFileList
                     intCount += 1
                     objProgressBar.Value = intCount
 
-                    strRFID = pIn2String(objGrid(6, iRow).Value)
-                    strFileId = pIn2String(objGrid(1, iRow).Value)
+                    strRFID = pIn2String(objGrid(COL_FILE_NM, iRow).Value)
+                    strFileId = pIn2String(objGrid(COL_FILE_ID, iRow).Value)
                     FileName = pIn2String(objGrid(COL_FILEFULL, iRow).Value)
                     lblMessageStatus.Text = strRFID
 
@@ -803,7 +803,7 @@ Partial Public Class frmFileList
                     End If
 
                     If DSO_SUBJECT = mMSG_FILE_ID Then
-                        DSO_SUBJECT = pCreateFileInfoToFileID(pIn2String(objGrid(1, iRow).Value),
+                        DSO_SUBJECT = pCreateFileInfoToFileID(pIn2String(objGrid(COL_FILE_ID, iRow).Value),
                                                           pIn2Number(objGrid(COL_差換回数, iRow).Value))
                     End If
                     If DSO_TITLE = mMSG_SPACE Then

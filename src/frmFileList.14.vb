@@ -121,7 +121,7 @@ Partial Public Class frmFileList
             lblMessageStatus.Visible = False
 
             ''Direct Connect
-            strFileID = pIn2String(Me.objGrid.Item(1, intRowNoCurr).Value, False, "", False)
+            strFileID = pIn2String(Me.objGrid.Item(COL_FILE_ID, intRowNoCurr).Value, False, "", False)
 
             strSql = "Update T_FILEINFO"
             strSql += " SET "
@@ -195,7 +195,7 @@ Partial Public Class frmFileList
             lblMessageStatus.Visible = False
 
             ''Direct Connect
-            strFileID = pIn2String(Me.objGrid.Item(1, intRowNoCurr).Value, False, "", False)
+            strFileID = pIn2String(Me.objGrid.Item(COL_FILE_ID, intRowNoCurr).Value, False, "", False)
 
             ' Straight apostrophes become the full-width ’ here, and the replaced text is also
             ' what the grid shows.

@@ -186,7 +186,7 @@ Partial Public Class frmFileList
             GoTo EndRoutine
         End If
         Try
-            Dim strSEQ As String = pIn2String(objGrid(1, intRow).Value, False, "", False)
+            Dim strSEQ As String = pIn2String(objGrid(COL_FILE_ID, intRow).Value, False, "", False)
             ' A blank folder ID cell reads as "00000".
             Dim strFolder As String = pIn2String(objGrid(COL_FOLDER_ID, intRow).Value, False, "00000", False)
             Dim strFolderID As String = txtFolderID.Text
@@ -197,16 +197,15 @@ Partial Public Class frmFileList
             Dim strMessage As String = ""
 
             strText = strSEQ + "  -  " + strFolderShort
-            ' Column 1 holds the file ID and column 6 the file name.
-            TxtFileIDCurr.Text = pIn2String(objGrid(1, intRow).Value, False, "", False)
-            TxtFileNmCurr.Text = pIn2String(objGrid(6, intRow).Value, False, "", False)
+            TxtFileIDCurr.Text = pIn2String(objGrid(COL_FILE_ID, intRow).Value, False, "", False)
+            TxtFileNmCurr.Text = pIn2String(objGrid(COL_FILE_NM, intRow).Value, False, "", False)
             pShowMessageLabel(Me, lblMessage, True, "取得中です...", 3)
             objStatus.Refresh()
             lblMessageStatus.Visible = True
             lblMessageStatus.Text = " " + "ファイルコメントを取得中..."
             MDBGetFileComment(TxtFileIDCurr.Text, LstCommentCurr, False)
             If TxtFolderRootClick.Visible = False Then
-                objToolTip.SetToolTip(objGrid, pIn2String(objGrid(6, intRow).Value, False, "", False))
+                objToolTip.SetToolTip(objGrid, pIn2String(objGrid(COL_FILE_NM, intRow).Value, False, "", False))
             Else
                 TxtFolderRootClick.Text = " " + strFolderRoot
                 objToolTip.SetToolTip(objGrid, strFolderRoot)

@@ -400,8 +400,7 @@ Partial Public Class frmFileList
 
         Dim ANS As MsgBoxResult = MsgBoxResult.No
         Dim MSG As String = "ファイル属性を更新します."
-        ' The row and FILE_ID are read from the current cell once the checks pass. Column 1 holds
-        ' FILE_ID.
+        ' The row and FILE_ID are read from the current cell once the checks pass.
         Dim RowIdx As Integer = -1
         Dim FileID As String = ""
 
@@ -418,7 +417,7 @@ Partial Public Class frmFileList
                                     MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
             RowIdx = Me.objGrid.CurrentCell.RowIndex
-            FileID = Me.objGrid.Item(1, objGrid.CurrentCell.RowIndex).Value.ToString
+            FileID = Me.objGrid.Item(COL_FILE_ID, objGrid.CurrentCell.RowIndex).Value.ToString
 
             If Me.ChkAllDispFiles.Checked Then
                 MSG = "表示されている全てのファイル属性を更新します."
@@ -615,7 +614,7 @@ Partial Public Class frmFileList
         Else
             Me.objGrid.Focus()
             ' Selecting column 6 of the first row gives the grid a current cell after each search.
-            Me.objGrid.Item(6, 0).Selected = True
+            Me.objGrid.Item(COL_FILE_NM, 0).Selected = True
 
             '-------------------------------------------
             Dim FolderShort As String = basComm.pIn2String(Me.objGrid.Item(COL_FOLDER_SHORT, 0).Value, False, "", False).ToLower

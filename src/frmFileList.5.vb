@@ -344,10 +344,10 @@ Partial Public Class frmFileList
 
         For i = intStartRow To objGrid.RowCount - 1
             ' Column 6 holds the file name that the search text is compared against.
-            strValFileNm = objGrid.Item(6, i).Value.ToString
+            strValFileNm = objGrid.Item(COL_FILE_NM, i).Value.ToString
             strValFileNm = StrConv(strValFileNm.ToLower, VbStrConv.Narrow)
             If strValFileNm.IndexOf(strFileNm) > -1 Then
-                Me.objGrid.CurrentCell = objGrid.Item(6, i)
+                Me.objGrid.CurrentCell = objGrid.Item(COL_FILE_NM, i)
                 blnFind = True
                 Exit For
             End If

@@ -28,20 +28,20 @@ Partial Public Class frmFileList
             Dim intRow As Integer = objGrid.CurrentCell.RowIndex
             Dim msgRetVal As MsgBoxResult = MsgBoxResult.No
             Dim strMSG As String = ""
-            Dim strFileID As String = pIn2String(objGrid.Item(1, intRow).Value, False, "", False)
+            Dim strFileID As String = pIn2String(objGrid.Item(COL_FILE_ID, intRow).Value, False, "", False)
             Dim strFolderShort As String = pIn2String(objGrid.Item(COL_FOLDER_SHORT, intRow).Value, False, "", False)
             Dim strFileFull As String = pIn2String(objGrid.Item(COL_FILEFULL, intRow).Value, False, "", False)
             Dim intPage As Integer = 0
-            ' Only columns 1 and 6 react to a double-click. Any other column does nothing.
+            ' Only the FILE_ID and file name columns react to a double-click. Any other column does nothing.
             Select Case objGrid.CurrentCell.ColumnIndex
                 '***ダブルクリックOpenパターン
-                Case 1
+                Case COL_FILE_ID
                     '***2023/05/15　pOpenFileToClick()が入っていたため、見直し.
                     '***列移動指定がないためここには到達しない
                     If pbolModeSashi Then
                         Call SetfrmSashiToFileID()
                     End If
-                Case 6
+                Case COL_FILE_NM
                     ' Raised before the file is opened and the cell reselected, so a double-click
                     ' raised during that work returns at the guard above.
                     mbolGridEventsOn = True
@@ -92,8 +92,8 @@ Partial Public Class frmFileList
                     Call pShowMessageLabel(Me, lblMessage, False, "準備中です...", 3)
                     ' The open step may move the current cell, so selection and the current cell
                     ' are put back on column 6 of the double-clicked row.
-                    objGrid.Item(6, intRow).Selected = True
-                    objGrid.CurrentCell = objGrid.Item(6, intRow)
+                    objGrid.Item(COL_FILE_NM, intRow).Selected = True
+                    objGrid.CurrentCell = objGrid.Item(COL_FILE_NM, intRow)
                     mbolGridEventsOn = False
                     pDoevents()
                     Me.Focus()
@@ -358,7 +358,7 @@ Partial Public Class frmFileList
             pDoevents()
             ' Loads the comments for the file ID in column 1 of the current row before focus moves
             ' to the comment box.
-            Call MDBGetFileComment(objGrid.Item(1, objGrid.CurrentCell.RowIndex).Value.ToString.Trim, lstFileComment, True)
+            Call MDBGetFileComment(objGrid.Item(COL_FILE_ID, objGrid.CurrentCell.RowIndex).Value.ToString.Trim, lstFileComment, True)
             pDoevents()
             TxtFileComment01.Focus()
         Else
@@ -433,8 +433,8 @@ Partial Public Class frmFileList
         objFormSerch.txtFolderID.Text = txtFolderID.Text
         objFormSerch.txtFolderChange.Text = txtFolderChange.Text
         objFormSerch.TxtFolderRoot.Text = TxtFolderRoot.Text.Trim
-        objFormSerch.txtFileNm.Text = pIn2String(objGrid.Item(6, objGrid.CurrentCell.RowIndex).Value, False, "", False)
-        objFormSerch.pstrFileId = pIn2String(objGrid.Item(1, objGrid.CurrentCell.RowIndex).Value, False, "", False)
+        objFormSerch.txtFileNm.Text = pIn2String(objGrid.Item(COL_FILE_NM, objGrid.CurrentCell.RowIndex).Value, False, "", False)
+        objFormSerch.pstrFileId = pIn2String(objGrid.Item(COL_FILE_ID, objGrid.CurrentCell.RowIndex).Value, False, "", False)
         ' Search mode also makes AppInitial skip the folder combo and the saved form settings.
         objFormSerch.pbolModeSerchForm = True
         objFormSerch.Tag = mMSG_TAG_SEACH
@@ -478,8 +478,8 @@ Partial Public Class frmFileList
         Else
             Dim objFormHistory As New frmHistory
 
-            objFormHistory.txtFileID.Text = pIn2String(objGrid.Item(1, objGrid.CurrentCell.RowIndex).Value, False, "", False)
-            objFormHistory.txtFileNm.Text = pIn2String(objGrid.Item(6, objGrid.CurrentCell.RowIndex).Value, False, "", False)
+            objFormHistory.txtFileID.Text = pIn2String(objGrid.Item(COL_FILE_ID, objGrid.CurrentCell.RowIndex).Value, False, "", False)
+            objFormHistory.txtFileNm.Text = pIn2String(objGrid.Item(COL_FILE_NM, objGrid.CurrentCell.RowIndex).Value, False, "", False)
             objFormHistory.txtFileFull.Text = pIn2String(objGrid.Item(COL_FILEFULL, objGrid.CurrentCell.RowIndex).Value, False, "", False)
             If txtFolderSashi.Text.Length = 0 Then
                 objFormHistory.txtFolderSashi.Text = ""

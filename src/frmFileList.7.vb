@@ -324,7 +324,7 @@ ExitTry:
     Private Function OpenChkSakiFileChange(ByVal bolModeCopy As Boolean) As eRetCode
         Dim bolRetC As eRetCode = eRetCode.failed
         Dim intRowNo As Integer = objGrid.CurrentCell.RowIndex
-        Dim strFileMoto As String = objGrid(6, intRowNo).Value.ToString.Trim() 'ｽﾃｰﾀｽ 元ファイル名
+        Dim strFileMoto As String = objGrid(COL_FILE_NM, intRowNo).Value.ToString.Trim() 'ｽﾃｰﾀｽ 元ファイル名
         Dim strFileEdit As String = objGrid(COL_FILE_EDIT, intRowNo).Value.ToString.Trim()    '編集ファイル
         Dim strFileToGrid As String = objGrid(COL_FILEFULL, intRowNo).Value.ToString.Trim() '元ファイルpath名Full
         Dim strFileTo As String = pAdd_PathFile(txtFolderChange.Text, strFileEdit)    '変更ファイルpath名Full
@@ -355,7 +355,7 @@ ExitTry:
                                 MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             '元のファイルが存在しません.
 
-            pRetVal = pMDBUpdateFileInfoToFindFlg(pIn2String(objGrid(1, intRowNo).Value, False, "", False)) 'ファイルID
+            pRetVal = pMDBUpdateFileInfoToFindFlg(pIn2String(objGrid(COL_FILE_ID, intRowNo).Value, False, "", False)) 'ファイルID
             objGrid.Rows(intRowNo).DefaultCellStyle.BackColor = Color.Gray
             objGrid.Rows(intRowNo).DefaultCellStyle.ForeColor = Color.White
 
@@ -580,7 +580,7 @@ ExitTry:
         End If
         Try
             ' Same 7-digit ID prefix as [作成] and the related-file list.
-            strFileID = pIn2Number(objGrid(1, intRowNo).Value).ToString(pFORMAT_NUM7)
+            strFileID = pIn2Number(objGrid(COL_FILE_ID, intRowNo).Value).ToString(pFORMAT_NUM7)
             strRefFileToNameWithID = strFileID & "_" & strRefFileNameOnly       '参照ファイル名 With ID
             strRefFileToFull = pAdd_PathFileNet(strCalcFileFolder, strRefFileToNameWithID)
 
@@ -673,7 +673,7 @@ ExitTry:
         Dim intRowNo As Integer = objGrid.CurrentCell.RowIndex
         Dim typFI As New pinfFile
         Dim typDSO As New pinfDSOFile
-        Dim strFileID As String = objGrid(1, intRowNo).Value.ToString.Trim()
+        Dim strFileID As String = objGrid(COL_FILE_ID, intRowNo).Value.ToString.Trim()
         Dim strMsg As String = ""
         Dim eMsg As MsgBoxResult = MsgBoxResult.No
         ' The target is overwritten. A copy error returns failed without asking anything.
