@@ -826,11 +826,11 @@ Partial Public Class frmFileList
             If pbolDebugMode = True Then
                 Dim pstr As New List(Of String)
                 mintCountEvents += 1
-                pstr.Add("objGrid_RowEnter..." & mintCountEvents.ToString("#,0").ToString)
+                pstr.Add("objGrid_RowEnter..." & mintCountEvents.ToString("#,0"))
 
                 ' The count is padded to three digits for the file name, so 7 gives
                 ' "007_objGrid_RowEnter". From 1000 upward the prefix grows to four digits.
-                pLogPutToFile(pstr, (mintCountEvents.ToString("000").ToString & "_objGrid_RowEnter"))
+                pLogPutToFile(pstr, (mintCountEvents.ToString("000") & "_objGrid_RowEnter"))
 
                 pDoevents()
 
@@ -888,17 +888,17 @@ Partial Public Class frmFileList
                 If pbolDebugMode = True Then
                     Dim pstr As New List(Of String)
                     mintCountEvents += 1
-                    pstr.Add("objGrid_CellValueChanged...mbolCellValueChanging" & mintCountEvents.ToString("#,0").ToString)
+                    pstr.Add("objGrid_CellValueChanged...mbolCellValueChanging" & mintCountEvents.ToString("#,0"))
 
-                    pLogPutToFile(pstr, (mintCountEvents.ToString("000").ToString & "_objGrid_CellValueChanged.mbolCellValueChanging"))
+                    pLogPutToFile(pstr, (mintCountEvents.ToString("000") & "_objGrid_CellValueChanged.mbolCellValueChanging"))
                 End If
             Else
                 If pbolDebugMode = True Then
                     Dim pstr As New List(Of String)
                     mintCountEvents += 1
-                    pstr.Add("objGrid_CellValueChanged..." & mintCountEvents.ToString("#,0").ToString)
+                    pstr.Add("objGrid_CellValueChanged..." & mintCountEvents.ToString("#,0"))
 
-                    pLogPutToFile(pstr, (mintCountEvents.ToString("000").ToString & "_objGrid_CellValueChanged"))
+                    pLogPutToFile(pstr, (mintCountEvents.ToString("000") & "_objGrid_CellValueChanged"))
 
                 End If
                 mbolCellValueChanging = True

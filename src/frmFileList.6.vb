@@ -20,8 +20,8 @@ Partial Public Class frmFileList
             If pbolDebugMode Then
                 Dim strLogs As New List(Of String)
                 mintCountEvents += 1
-                strLogs.Add("objGrid_DoubleClick..." & mintCountEvents.ToString("#,0").ToString)
-                Call pLogPutToFile(strLogs, mintCountEvents.ToString("000").ToString & "_objGrid_DoubleClick", False)
+                strLogs.Add("objGrid_DoubleClick..." & mintCountEvents.ToString("#,0"))
+                Call pLogPutToFile(strLogs, mintCountEvents.ToString("000") & "_objGrid_DoubleClick", False)
             End If
             '******2022/04/19 add end
             mbolGridEventsDoubleClick = True
@@ -123,8 +123,8 @@ Partial Public Class frmFileList
             If pbolDebugMode Then
                 Dim strLogs As New List(Of String)
                 mintCountEvents += 1
-                strLogs.Add("objGrid_Sorted..." & mintCountEvents.ToString("#,0").ToString & " : " & mbolGridEventsSort.ToString)
-                Call pLogPutToFile(strLogs, mintCountEvents.ToString("000").ToString & "_objGrid_Sorted", False)
+                strLogs.Add("objGrid_Sorted..." & mintCountEvents.ToString("#,0") & " : " & mbolGridEventsSort.ToString)
+                Call pLogPutToFile(strLogs, mintCountEvents.ToString("000") & "_objGrid_Sorted", False)
             End If
             '*PageOFF
             If mbolGridEventsSort Then
@@ -145,8 +145,8 @@ Partial Public Class frmFileList
             If pbolDebugMode Then
                 Dim strLogs As New List(Of String)
                 mintCountEvents += 1
-                strLogs.Add("objGrid_SortCompare..." & mintCountEvents.ToString("#,0").ToString & " : " & mbolGridEventsSort.ToString)
-                Call pLogPutToFile(strLogs, mintCountEvents.ToString("000").ToString & "_objGrid_SortCompare", False)
+                strLogs.Add("objGrid_SortCompare..." & mintCountEvents.ToString("#,0") & " : " & mbolGridEventsSort.ToString)
+                Call pLogPutToFile(strLogs, mintCountEvents.ToString("000") & "_objGrid_SortCompare", False)
             End If
 
             '*PageOn

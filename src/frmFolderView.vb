@@ -904,8 +904,8 @@ loope1:
             ' The stored colours are read as Win32 COLORREF values, in which red sits in the low
             ' byte.
             ' Colours never saved in M_DIV are empty; the cell then keeps black text on white.
-            If arrySelect(2).Length > 0 Then bk01 = System.Drawing.ColorTranslator.FromWin32(pIn2Number(pIn2Number(arrySelect(2))))
-            If arrySelect(3).Length > 0 Then ft01 = System.Drawing.ColorTranslator.FromWin32(pIn2Number(pIn2Number(arrySelect(3))))
+            If arrySelect(2).Length > 0 Then bk01 = System.Drawing.ColorTranslator.FromWin32(pIn2Number(arrySelect(2)))
+            If arrySelect(3).Length > 0 Then ft01 = System.Drawing.ColorTranslator.FromWin32(pIn2Number(arrySelect(3)))
             objGrid(COL_確認状態, intRowNo).Style.BackColor = bk01
             objGrid(COL_確認状態, intRowNo).Style.ForeColor = ft01
             If bolDate1 = True Then
