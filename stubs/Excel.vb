@@ -1,7 +1,7 @@
 ' Stand-in for Microsoft.Office.Interop.Excel (the Excel COM object model): only the members that
-' frmFileList.15.vb, frmFileList.16.vb and basExcel call. Excel is not started: cell values are kept
-' in a ClosedXML workbook, which reads and writes the .xlsx file. Formatting maps simply onto
-' ClosedXML styles; colours arrive as Win32 BGR integers.
+' frmFileList.ExcelExport.vb, frmFileList.RefDocAndSelection.vb and basExcel call. Excel is not
+' started: cell values are kept in a ClosedXML workbook, which reads and writes the .xlsx file.
+' Formatting maps simply onto ClosedXML styles; colours arrive as Win32 BGR integers.
 Imports ClosedXML.Excel
 
 Namespace Global.Microsoft.Office.Interop.Excel

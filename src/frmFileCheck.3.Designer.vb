@@ -1,4 +1,0 @@
-Partial Class frmFileCheck
-	Inherits System.Windows.Forms.Form
-
-End Class
