@@ -920,15 +920,15 @@ EndProc:
 
 
         '
-        If minfDiv.strDiv01.Length = 0 Then Me.ChkStatus01.Visible = False Else Me.ChkStatus01.Visible = True
-        ' Check boxes are hidden for an empty name and shown otherwise. This test does not trim, so a name
-        ' of only spaces keeps its check box visible.
-        If minfDiv.strDiv02.Length = 0 Then Me.ChkStatus02.Visible = False Else Me.ChkStatus02.Visible = True
-        If minfDiv.strDiv03.Length = 0 Then Me.ChkStatus03.Visible = False Else Me.ChkStatus03.Visible = True
-        If minfDiv.strDiv04.Length = 0 Then Me.ChkStatus04.Visible = False Else Me.ChkStatus04.Visible = True
-        If minfDiv.strDiv05.Length = 0 Then Me.ChkStatus05.Visible = False Else Me.ChkStatus05.Visible = True
-        If minfDiv.strDiv06.Length = 0 Then Me.ChkStatus06.Visible = False Else Me.ChkStatus06.Visible = True
-        If minfDiv.strDiv07.Length = 0 Then Me.ChkStatus07.Visible = False Else Me.ChkStatus07.Visible = True
+        Me.ChkStatus01.Visible = minfDiv.strDiv01.Length > 0
+        ' Check boxes are hidden for an empty name and shown otherwise. This test does not trim, so
+        ' a name of only spaces keeps its check box visible.
+        Me.ChkStatus02.Visible = minfDiv.strDiv02.Length > 0
+        Me.ChkStatus03.Visible = minfDiv.strDiv03.Length > 0
+        Me.ChkStatus04.Visible = minfDiv.strDiv04.Length > 0
+        Me.ChkStatus05.Visible = minfDiv.strDiv05.Length > 0
+        Me.ChkStatus06.Visible = minfDiv.strDiv06.Length > 0
+        Me.ChkStatus07.Visible = minfDiv.strDiv07.Length > 0
         '
 
         If objMenuSelect01.Text.Trim.Length = 0 Then
