@@ -544,20 +544,26 @@ Partial Public Class frmFileCheck
                                 End If
                             End If
 
-                            pRetVal = pMDBWriteFileInfo(inf, strFolderId, strChangeFolder, strSashiFolder,
-                                                        strAp, txtSerchYMD, txtSerchYMDprev, ChkFileID, datSt, pDBCMD,
-                                                        ChkRenameBat, lngFileID, lngFileCount, lngFileCountInsert,
-                                                        lngFileCountUpdate, strMsg, lstinfT_FILEINFO, True,
-                                                        chkDSONoSerach.Checked, boolChangeStatus)
-                            ' Each failure puts three lines in the result log: a numbered
-                            ' separator, the full path and the message indented by a tab.
-                            If pRetVal = basComm.eRetCode.failed Then
-                                lngFileCountError = lngFileCountError + 1
-                                dmDuplicateFilePath.Add("---" & lngFileCountError.ToString("#,##0"))
-                                dmDuplicateFilePath.Add(inf.FullName)
-                                dmDuplicateFilePath.Add(vbTab & strMsg)
+                            ' A file under an excluded folder path is counted as skipped above and not
+                            ' written, as the rows of those folders were deleted before the scan.
+                            If boolFind = True Then
+                                'なにもしない
                             Else
-                                lngFileCountAllfind = lngFileCountAllfind + 1
+                                pRetVal = pMDBWriteFileInfo(inf, strFolderId, strChangeFolder, strSashiFolder,
+                                                            strAp, txtSerchYMD, txtSerchYMDprev, ChkFileID, datSt, pDBCMD,
+                                                            ChkRenameBat, lngFileID, lngFileCount, lngFileCountInsert,
+                                                            lngFileCountUpdate, strMsg, lstinfT_FILEINFO, True,
+                                                            chkDSONoSerach.Checked, boolChangeStatus)
+                                ' Each failure puts three lines in the result log: a numbered
+                                ' separator, the full path and the message indented by a tab.
+                                If pRetVal = basComm.eRetCode.failed Then
+                                    lngFileCountError = lngFileCountError + 1
+                                    dmDuplicateFilePath.Add("---" & lngFileCountError.ToString("#,##0"))
+                                    dmDuplicateFilePath.Add(inf.FullName)
+                                    dmDuplicateFilePath.Add(vbTab & strMsg)
+                                Else
+                                    lngFileCountAllfind = lngFileCountAllfind + 1
+                                End If
                             End If
 
                         End If
