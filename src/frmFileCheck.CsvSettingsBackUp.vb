@@ -367,11 +367,11 @@ Partial Public Class frmFileCheck
                     strSQL += " , " & pCDATE & dtNow.ToString(pFORMAT_DATE_YMDTIME) & pCDATE
                     strSQL += " , " & pCDATE & dtNow.ToString(pFORMAT_DATE_YMDTIME) & pCDATE
 
-                    strSQL += " ,'" & pCompuerName & "' "
-                    strSQL += " ,'" & pCompuerName & "' "
+                    strSQL += " ,'" & pCompuerLogInUserName & "' "
+                    strSQL += " ,'" & pCompuerLogInUserName & "' "
 
-                    strSQL += " ,'" & pCompuerLogInUserName & "' "
-                    strSQL += " ,'" & pCompuerLogInUserName & "' "
+                    strSQL += " ,'" & pCompuerName & "' "
+                    strSQL += " ,'" & pCompuerName & "' "
 
                     strSQL += " , " & pINT_INVALID_OFF.ToString
 
@@ -484,11 +484,11 @@ Partial Public Class frmFileCheck
                     strSQL += " , " & pCDATE & dtNow.ToString(pFORMAT_DATE_YMDTIME) & pCDATE
                     strSQL += " , " & pCDATE & dtNow.ToString(pFORMAT_DATE_YMDTIME) & pCDATE
 
-                    strSQL += " ,'" & pCompuerName & "' "
-                    strSQL += " ,'" & pCompuerName & "' "
+                    strSQL += " ,'" & pCompuerLogInUserName & "' "
+                    strSQL += " ,'" & pCompuerLogInUserName & "' "
 
-                    strSQL += " ,'" & pCompuerLogInUserName & "' "
-                    strSQL += " ,'" & pCompuerLogInUserName & "' "
+                    strSQL += " ,'" & pCompuerName & "' "
+                    strSQL += " ,'" & pCompuerName & "' "
 
                     strSQL += " , " & pINT_INVALID_OFF.ToString
 
@@ -629,11 +629,11 @@ Partial Public Class frmFileCheck
                     strSQL += " , " & pCDATE & dtNow.ToString(pFORMAT_DATE_YMDTIME) & pCDATE
                     strSQL += " , " & pCDATE & dtNow.ToString(pFORMAT_DATE_YMDTIME) & pCDATE
 
-                    strSQL += " ,'" & pCompuerName & "' "
-                    strSQL += " ,'" & pCompuerName & "' "
+                    strSQL += " ,'" & pCompuerLogInUserName & "' "
+                    strSQL += " ,'" & pCompuerLogInUserName & "' "
 
-                    strSQL += " ,'" & pCompuerLogInUserName & "' "
-                    strSQL += " ,'" & pCompuerLogInUserName & "' "
+                    strSQL += " ,'" & pCompuerName & "' "
+                    strSQL += " ,'" & pCompuerName & "' "
 
                     strSQL += " , " & pINT_INVALID_OFF.ToString
 
@@ -742,11 +742,11 @@ Partial Public Class frmFileCheck
                     strSQL += " , " & pCDATE & dtNow.ToString(pFORMAT_DATE_YMDTIME) & pCDATE
                     strSQL += " , " & pCDATE & dtNow.ToString(pFORMAT_DATE_YMDTIME) & pCDATE
 
-                    strSQL += " ,'" & pCompuerName & "' "
-                    strSQL += " ,'" & pCompuerName & "' "
+                    strSQL += " ,'" & pCompuerLogInUserName & "' "
+                    strSQL += " ,'" & pCompuerLogInUserName & "' "
 
-                    strSQL += " ,'" & pCompuerLogInUserName & "' "
-                    strSQL += " ,'" & pCompuerLogInUserName & "' "
+                    strSQL += " ,'" & pCompuerName & "' "
+                    strSQL += " ,'" & pCompuerName & "' "
 
                     strSQL += " , " & pINT_INVALID_OFF.ToString
 
@@ -919,6 +919,15 @@ Partial Public Class frmFileCheck
             pEnabledCommandBoutton(Me, True, False, True)
 
         Catch ex As Exception
+
+            strMessageBox = "MDBBackUP.で処理エラーがありました."
+            strMessageBox = strMessageBox & vbCrLf & " " & ex.Message
+            strMessageBox = strMessageBox & vbCrLf & "のエラーがありました."
+            MessageBox.Show(Me, strMessageBox, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+
+            ' The shared connection was closed above, so it is opened again for the later
+            ' database calls.
+            pRetVal = pMDBConnect(strMessageBox)
 
         End Try
 

@@ -29,7 +29,7 @@ Public Class SqlServerTests
 
     <Fact>
     Public Sub ConnectingToTheServerRegistersAndScansThere()
-        For Each table In {"T_FILEINFO", "M_FOLDER", "M_DIV", "T_FOLDER", "T_FOLDER3", "T_EXTEND", "M_FILE_TYPE", "INI_SETTING", "INI_STATUS"}
+        For Each table In {"T_FILEINFO", "M_FOLDER", "M_DIV", "T_FOLDER", "T_FOLDER3", "T_EXTEND", "M_FILE_TYPE", "INI_SETTING", "INI_STATUS", "M_EXCLUSION_FOLDER"}
             ServerQuery("delete from " & table)
         Next
         Ui.Run(Sub()
@@ -46,6 +46,10 @@ Public Class SqlServerTests
                    Assert.Contains("調査が終了しました.", Ui.Messages)
                    Assert.Equal("\a.txt", ServerQuery("select file_fullname_org from T_FILEINFO")(0)(0))
                    Assert.Empty(App.Query("select * from T_FILEINFO"))
+                   ' An excluded subfolder is stored with who added it and on which computer.
+                   frm.cmdFolderExclusion.PerformClick()
+                   App.Drop(frm, "lstFolderExclusion_DragDrop", Path.GetDirectoryName(App.MakeFile("sub/c.txt")))
+                   Assert.Equal({Environment.UserName, Environment.MachineName}, ServerQuery("select MK_LOGINUSER, MK_COMPUTER from M_EXCLUSION_FOLDER")(0))
                    Ui.Replies.Enqueue(Sub(f As Form)
                                           CType(f, frmSettingSystem).chkSQLServer.Checked = False
                                           CType(f, frmSettingSystem).CmdSave.PerformClick()
