@@ -724,18 +724,19 @@ Public Class frmStatusDiv
                     strUpdate = "Update T_FILEINFO"
                     ' Rows are matched by their old status text, not by slot number. Only files of
                     ' this folder whose 状態 equals the Prev name are renamed, and their 状態番号 is set
-                    ' to the slot number ii. The statements run in slot order on the same table.
-                    ' If slot 1's new name equals slot 2's old name, the rows renamed by slot 1
-                    ' are matched again by slot 2.
+                    ' to the slot number ii. The statements run in slot order on the same table, so
+                    ' rows already given an earlier slot's number by this loop are not matched
+                    ' again, which keeps two slots that swap names apart.
                     strUpdate &= " Set "
                     strUpdate &= " 状態            = ? "
                     strUpdate &= ",状態番号        = ? "
                     strUpdate &= " Where folder_id = ? "
                     strUpdate &= " And 状態        = ? "
+                    strUpdate &= " And (状態番号 Is Null Or 状態番号 < 1 Or 状態番号 >= ?) "
 
                     SqlCmd.CommandText = strUpdate
                     SqlCmd.Parameters.Clear()
-                    ' OleDb binds '?' by position, so these four must stay in the order of the
+                    ' OleDb binds '?' by position, so these five must stay in the order of the
                     ' placeholders above.
                     SqlCmd.Parameters.AddWithValue("?", strStatus01)
                     SqlCmd.Parameters.AddWithValue("?", ii)
@@ -743,6 +744,7 @@ Public Class frmStatusDiv
                     ' and the function returns failed.
                     SqlCmd.Parameters.AddWithValue("?", CLng(strfolderId))
                     SqlCmd.Parameters.AddWithValue("?", strStatus01Prev)
+                    SqlCmd.Parameters.AddWithValue("?", ii)
                     SqlCmd.ExecuteNonQuery()
                     ' Counts statements run, not rows changed, so an update that matched no rows
                     ' still sets pbolUpdateSetting.

@@ -315,6 +315,14 @@ Public Class DialogTests
                    frm.txtDiv07.Text = "99.済"
                    frm.CmdSave.PerformClick()
                    Assert.Equal("99.済", App.Query("select 状態 from T_FILEINFO where file_name_org = 'b.txt'")(0)(0))
+                   ' Two slots that swap names swap their files' names too.
+                   Dim one = frm.txtDiv01.Text, two = frm.txtDiv02.Text
+                   App.Query("update T_FILEINFO set 状態 = '" & one & "', 状態番号 = 1 where file_name_org = 'a.txt'")
+                   App.Query("update T_FILEINFO set 状態 = '" & two & "', 状態番号 = 2 where file_name_org = 'b.txt'")
+                   frm.txtDiv01.Text = two
+                   frm.txtDiv02.Text = one
+                   frm.CmdSave.PerformClick()
+                   Assert.Equal({two, 1L, one, 2L}, App.Query("select a.状態, a.状態番号, b.状態, b.状態番号 from T_FILEINFO a, T_FILEINFO b where a.file_name_org = 'a.txt' and b.file_name_org = 'b.txt'")(0))
                    ' 初期値 puts the default names back (saved only by 保存).
                    frm.cmdDefault.PerformClick()
                    Assert.Equal({"10.依頼中(初回)", "99.済:対象外"}, {frm.txtDiv03.Text, frm.txtDiv07.Text})
