@@ -829,6 +829,10 @@ Partial Public Class frmFileList
 
                     objRET = pDSOSetFilePropertySpace(FileName, infDso)
                     If objRET = eRetCode.failed Then
+                        ' The file was made writable above; it is put back as it was.
+                        If pIn2String(objGrid(COL_ファイル読取専用, iRow).Value).Length > 0 Then
+                            pRetVal = pFile2SetReadOnly(FileName, False)
+                        End If
                     Else
 
                         'ファイル情報の復旧

@@ -382,7 +382,7 @@ Public Class FileListTests
                End Sub)
     End Sub
 
-    ''' <summary>Job 8: 属性更新 writes title, FILE_ID subject, a blank comment and read-only into the document, keeps its dates, updates T_FILEINFO and the history.</summary>
+    ''' <summary>Job 8: 属性更新 writes title, FILE_ID subject, a blank comment and read-only into the document, keeps its dates, updates T_FILEINFO and the history; a read-only file it cannot write stays read-only.</summary>
     <Fact>
     Public Sub DocumentPropertiesAreWrittenAndTheDatesKept()
         Ui.Run(Sub()
@@ -390,6 +390,8 @@ Public Class FileListTests
                    Dim full = Path.Combine(App.WorkFolder, "doc.xlsx")
                    Dim written As New DateTime(2020, 1, 2, 3, 4, 5)
                    File.SetLastWriteTime(full, written)
+                   File.SetAttributes(Path.Combine(App.WorkFolder, "x.txt"), FileAttributes.ReadOnly)
+                   SetRow("x.txt", "file_readonly = 1")
                    Dim id = CInt(Cell("doc.xlsx", "file_id")).ToString("00000")
                    OpenList(main, Sub(frm)
                                       Search(frm)
@@ -404,7 +406,11 @@ Public Class FileListTests
                                       frm.rdoReadOnlyOn.Checked = True
                                       frm.cmdUpdateInfo.PerformClick()
                                       Assert.Equal("FILE_ID:" & id & "のファイル属性を更新します.", Ui.Messages.Last())
+                                      ' A read-only text file, whose properties cannot be written, stays read-only.
+                                      Pick(frm, "x.txt")
+                                      frm.cmdUpdateInfo.PerformClick()
                                   End Sub)
+                   Assert.True(File.GetAttributes(Path.Combine(App.WorkFolder, "x.txt")).HasFlag(FileAttributes.ReadOnly))
                    Dim props = Properties(full)
                    Assert.Equal({"Plan", "FILE_ID:" & id & "@00000", ""}, {props.Title, props.Subject, If(props.Description, "")})
                    Assert.Equal(written, File.GetLastWriteTime(full))
@@ -412,6 +418,7 @@ Public Class FileListTests
                    Assert.Equal({"Plan", "FILE_ID:" & id & "@00000", "", 1L}, App.Query("select DSO_タイトル, DSO_件名, DSO_コメント, file_readonly + 0 from T_FILEINFO where file_name_org = 'doc.xlsx'")(0))
                    Assert.Contains("Plan", File.ReadAllLines(Path.Combine(App.SettingFolder, "00001", "cmbTitle.lst")))
                    File.SetAttributes(full, FileAttributes.Normal)
+                   File.SetAttributes(Path.Combine(App.WorkFolder, "x.txt"), FileAttributes.Normal)
                End Sub)
     End Sub
 
