@@ -748,6 +748,7 @@ Partial Public Class frmFileList
         Select Case sender.name.ToString.ToLower
             Case "lbl01"
                 Me.TxtFileComment01.Focus()
+                objTextComment = TxtFileComment01
         End Select
 
         objTextComment.Text = ""
@@ -932,6 +933,7 @@ Partial Public Class frmFileList
                 mbolSerchEvents = False
             End If
         Catch ex As Exception
+            mbolSerchEvents = False
         End Try
         ' This reset sits after the Catch so that a failed update cannot leave
         ' mbolCellValueChanging set. Left set, it would route every later edit into the

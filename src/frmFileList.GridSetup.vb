@@ -660,7 +660,7 @@ Partial Public Class frmFileList
 		Dim lngIDX As Integer = 0
 		
 
-        cmbExtend.Items.Clear()
+        lstCompany.Items.Clear()
 
         cmbExtend.Items.Add("")
 
@@ -771,7 +771,7 @@ Partial Public Class frmFileList
 				Else
 					chkDelColumn.Checked = True
 				End If
-				
+				bolRtn = eRetCode.ok
 			End If
 			drRecord.Close()
 			

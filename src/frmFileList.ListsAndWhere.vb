@@ -244,7 +244,8 @@ Partial Public Class frmFileList
                             GoTo continue_do0
                         End If
 
-                        strTmp = strTmp.Replace(strFolderRoot, "")
+                        ' Folders more than five levels below the root are left out.
+                        strTmp = strFolderOrg0
                         lngFolderLenChk = strTmp.Length - strTmp.Replace("\", "").Length
                         If lngFolderLenChk > 5 Then
                             GoTo continue_do0
