@@ -933,11 +933,12 @@ Partial Public Class frmFileList
                 mbolSerchEvents = False
             End If
         Catch ex As Exception
-            mbolSerchEvents = False
         End Try
-        ' This reset sits after the Catch so that a failed update cannot leave
-        ' mbolCellValueChanging set. Left set, it would route every later edit into the
-        ' logging-only branch.
+        ' These resets sit after the Catch so that a failed update cannot leave either flag set.
+        ' Left set, mbolCellValueChanging would route every later edit into the logging-only
+        ' branch, and mbolSerchEvents would make every later edit return at once. The nested
+        ' calls return from inside the Try and do not reach them.
+        mbolSerchEvents = False
         mbolCellValueChanging = False
 
     End Sub
