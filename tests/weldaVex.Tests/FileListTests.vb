@@ -390,7 +390,8 @@ Public Class FileListTests
                    Dim full = Path.Combine(App.WorkFolder, "doc.xlsx")
                    Dim written As New DateTime(2020, 1, 2, 3, 4, 5)
                    File.SetLastWriteTime(full, written)
-                   File.SetAttributes(Path.Combine(App.WorkFolder, "x.txt"), FileAttributes.ReadOnly)
+                   Dim text = Path.Combine(App.WorkFolder, "x.txt")
+                   File.SetAttributes(text, FileAttributes.ReadOnly)
                    SetRow("x.txt", "file_readonly = 1")
                    Dim id = CInt(Cell("doc.xlsx", "file_id")).ToString("00000")
                    OpenList(main, Sub(frm)
@@ -410,7 +411,7 @@ Public Class FileListTests
                                       Pick(frm, "x.txt")
                                       frm.cmdUpdateInfo.PerformClick()
                                   End Sub)
-                   Assert.True(File.GetAttributes(Path.Combine(App.WorkFolder, "x.txt")).HasFlag(FileAttributes.ReadOnly))
+                   Assert.True(File.GetAttributes(text).HasFlag(FileAttributes.ReadOnly))
                    Dim props = Properties(full)
                    Assert.Equal({"Plan", "FILE_ID:" & id & "@00000", ""}, {props.Title, props.Subject, If(props.Description, "")})
                    Assert.Equal(written, File.GetLastWriteTime(full))
@@ -418,7 +419,7 @@ Public Class FileListTests
                    Assert.Equal({"Plan", "FILE_ID:" & id & "@00000", "", 1L}, App.Query("select DSO_タイトル, DSO_件名, DSO_コメント, file_readonly + 0 from T_FILEINFO where file_name_org = 'doc.xlsx'")(0))
                    Assert.Contains("Plan", File.ReadAllLines(Path.Combine(App.SettingFolder, "00001", "cmbTitle.lst")))
                    File.SetAttributes(full, FileAttributes.Normal)
-                   File.SetAttributes(Path.Combine(App.WorkFolder, "x.txt"), FileAttributes.Normal)
+                   File.SetAttributes(text, FileAttributes.Normal)
                End Sub)
     End Sub
 
